@@ -1,0 +1,141 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FormAbout
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.PanelEx1 = New DevComponents.DotNetBar.PanelEx
+        Me.ButtonOk = New DevComponents.DotNetBar.ButtonX
+        Me.LabelVersion = New System.Windows.Forms.Label
+        Me.LabelApplicationName = New System.Windows.Forms.Label
+        Me.LabelCopyright = New System.Windows.Forms.Label
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox
+        Me.PanelEx1.SuspendLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'PanelEx1
+        '
+        Me.PanelEx1.CanvasColor = System.Drawing.SystemColors.Control
+        Me.PanelEx1.ColorSchemeStyle = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
+        Me.PanelEx1.Controls.Add(Me.ButtonOk)
+        Me.PanelEx1.Controls.Add(Me.LabelVersion)
+        Me.PanelEx1.Controls.Add(Me.LabelApplicationName)
+        Me.PanelEx1.Controls.Add(Me.LabelCopyright)
+        Me.PanelEx1.Controls.Add(Me.PictureBox2)
+        Me.PanelEx1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelEx1.Location = New System.Drawing.Point(0, 0)
+        Me.PanelEx1.Name = "PanelEx1"
+        Me.PanelEx1.Padding = New System.Windows.Forms.Padding(0, 0, 0, 1)
+        Me.PanelEx1.Size = New System.Drawing.Size(490, 287)
+        Me.PanelEx1.Style.Alignment = System.Drawing.StringAlignment.Center
+        Me.PanelEx1.Style.BackColor1.Color = System.Drawing.Color.White
+        Me.PanelEx1.Style.BackColor2.Color = System.Drawing.Color.White
+        Me.PanelEx1.Style.Border = DevComponents.DotNetBar.eBorderType.SingleLine
+        Me.PanelEx1.Style.BorderColor.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.BarDockedBorder
+        Me.PanelEx1.Style.BorderSide = DevComponents.DotNetBar.eBorderSide.None
+        Me.PanelEx1.Style.ForeColor.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.PanelText
+        Me.PanelEx1.Style.GradientAngle = 90
+        Me.PanelEx1.TabIndex = 4
+        '
+        'ButtonOk
+        '
+        Me.ButtonOk.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonOk.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueWithBackground
+        Me.ButtonOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.ButtonOk.Location = New System.Drawing.Point(403, 252)
+        Me.ButtonOk.Name = "ButtonOk"
+        Me.ButtonOk.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonOk.Style = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
+        Me.ButtonOk.TabIndex = 27
+        Me.ButtonOk.Text = "OK"
+        '
+        'LabelVersion
+        '
+        Me.LabelVersion.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelVersion.ForeColor = System.Drawing.SystemColors.ControlDarkDark
+        Me.LabelVersion.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.LabelVersion.Location = New System.Drawing.Point(3, 165)
+        Me.LabelVersion.Name = "LabelVersion"
+        Me.LabelVersion.Size = New System.Drawing.Size(484, 18)
+        Me.LabelVersion.TabIndex = 26
+        Me.LabelVersion.Text = "Version"
+        Me.LabelVersion.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'LabelApplicationName
+        '
+        Me.LabelApplicationName.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelApplicationName.ForeColor = System.Drawing.SystemColors.ControlDarkDark
+        Me.LabelApplicationName.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.LabelApplicationName.Location = New System.Drawing.Point(12, 105)
+        Me.LabelApplicationName.Name = "LabelApplicationName"
+        Me.LabelApplicationName.Size = New System.Drawing.Size(461, 60)
+        Me.LabelApplicationName.TabIndex = 25
+        Me.LabelApplicationName.Text = "Schoolhouse Test 3 Professional"
+        Me.LabelApplicationName.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'LabelCopyright
+        '
+        Me.LabelCopyright.ForeColor = System.Drawing.SystemColors.ControlDarkDark
+        Me.LabelCopyright.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.LabelCopyright.Location = New System.Drawing.Point(17, 205)
+        Me.LabelCopyright.Name = "LabelCopyright"
+        Me.LabelCopyright.Size = New System.Drawing.Size(347, 41)
+        Me.LabelCopyright.TabIndex = 24
+        Me.LabelCopyright.Text = "Copyright"
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Image = Global.ZallaLor.RalraBex.My.Resources.Resources.logo
+        Me.PictureBox2.Location = New System.Drawing.Point(152, 12)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(184, 90)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.PictureBox2.TabIndex = 20
+        Me.PictureBox2.TabStop = False
+        '
+        'FormAbout
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(490, 287)
+        Me.Controls.Add(Me.PanelEx1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FormAbout"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.PanelEx1.ResumeLayout(False)
+        Me.PanelEx1.PerformLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents PanelEx1 As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents ButtonOk As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents LabelVersion As System.Windows.Forms.Label
+    Friend WithEvents LabelApplicationName As System.Windows.Forms.Label
+    Friend WithEvents LabelCopyright As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+End Class
