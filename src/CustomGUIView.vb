@@ -396,7 +396,7 @@ Public Class CustomGUIView
 #End Region
 
     Public Sub SuggestionsListClear() Implements Keyoti.RapidSpell.DialogViews.IDialogView.SuggestionsListClear
-        suggestionsList.SelectedItem = -1
+        suggestionsList.DataSource = Nothing
     End Sub
 
     Public ReadOnly Property SuggestionsListSelectedItem() As String Implements Keyoti.RapidSpell.DialogViews.IDialogView.SuggestionsListSelectedItem

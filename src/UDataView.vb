@@ -515,7 +515,7 @@ Public Class UDataView
             'Comes form altered value of data, which must be retrieved before generation
             ngp.NumericUpDownSelect.Value = m_activeItemCount
             'the maximum items on a card
-            ngp.NumericUpDownSelect.Maximum = DataGridView1.Rows.Count - 1
+            ngp.NumericUpDownSelect.Maximum = DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0)
 
             Dim dialogResult As DialogResult = ngp.ShowDialog()
             If dialogResult = Windows.Forms.DialogResult.OK Then
@@ -537,7 +537,7 @@ Public Class UDataView
         ItemActivation(False)
 
         ' The first numberOfItems entries of the shuffled list become the rows to activate.
-        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(DataGridView1.Rows.Count - 1)
+        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0))
 
         'Activate the specified number of items
         For rowsGenerated As Integer = 0 To numberOfItems - 1
@@ -591,8 +591,8 @@ Public Class UDataView
         'Changes to data grid were taking a long time, so deactivate all events from firing until it is done editing
         Me.DataGridView1.SuspendLayout()
 
-        ' Rows.Count - 2 stops before the placeholder, which is taken to be the last row.
-        For rowIndex As Integer = 0 To DataGridView1.Rows.Count - 2
+        ' Stops before the placeholder, the last row when there is one.
+        For rowIndex As Integer = 0 To DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 2, 1)
             DataGridView1.Rows(rowIndex).Cells(1).Value = active
         Next rowIndex
 
@@ -629,8 +629,8 @@ Public Class UDataView
     End Function
 
     Private Sub UpdateItemCounts()
-        ' Subtracts one for the new-row placeholder.
-        ToolStripLabelTotalItems.Text = "Total Items:  " & DataGridView1.Rows.Count - 1
+        ' Subtracts one for the new-row placeholder, when there is one.
+        ToolStripLabelTotalItems.Text = "Total Items:  " & DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0)
         m_activeItemCount = ItemActivationCount()
         ToolStripLabelActiveItems.Text = "Active Items:  " & m_activeItemCount
     End Sub
@@ -1050,7 +1050,7 @@ Public Class UDataView
         ' When the check started below the first row, it wraps around and checks from the top.
         If Not result.Canceled AndAlso startRowIndex <> 0 Then
             startRowIndex = 0
-            endRowIndex = startRowIndex - 1
+            endRowIndex = row - 1
 
             result = CheckSpelling(startRowIndex, endRowIndex)
         End If
@@ -1070,8 +1070,8 @@ Public Class UDataView
         Dim Cell As DataGridViewCell = Nothing
         Dim result As New SpellCheckResult
 
-        ' Rows.Count - 2 leaves out the placeholder row.
-        For counter As Integer = startRowIndex To Me.DataGridView1.Rows.Count - 2
+        ' A placeholder row in the range holds no text, unless it is being edited.
+        For counter As Integer = startRowIndex To endRowIndex
             ' c takes only the values 2 and 4: Answer, then Clue.
             Dim c As Integer = 2
             Do
@@ -1556,7 +1556,7 @@ Public Class UDataView
             For counter = 0 To wordlistCollection.Count - 1
 
                 If GlobalVariables.MyGlobalVariables.Limited Then
-                    If DataGridView1.RowCount >= 26 Then Exit For
+                    If DataGridView1.RowCount - If(DataGridView1.AllowUserToAddRows, 1, 0) >= 25 Then Exit For
                 End If
 
                 Dim itemList As ArrayList = CType((wordlistCollection.Item(counter)), ArrayList)
@@ -1584,9 +1584,11 @@ Public Class UDataView
                 DataGridView1.Rows.Add(row)
             Next counter
             'Add another row
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(0).Value = DataGridView1.Rows.Count
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(3).Value = My.Resources.Image16
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(5).Value = "Any"
+            If DataGridView1.AllowUserToAddRows Then
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(0).Value = DataGridView1.Rows.Count
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(3).Value = My.Resources.Image16
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(5).Value = "Any"
+            End If
 
             If GlobalVariables.MyGlobalVariables.Limited Then
                 If DataGridView1.RowCount >= 26 Then Me.DataGridView1.AllowUserToAddRows = False
@@ -1785,9 +1787,9 @@ Public Class UDataView
             For counter As Integer = 0 To stringArray.Length - 1
                 'Check limited version row count - 25 or less
                 If GlobalVariables.MyGlobalVariables.Limited Then
-                    ' Here the placeholder row is present, so 26 rows means 25 items plus the
-                    ' placeholder. The import stops at the limited-edition cap.
-                    If DataGridView1.RowCount >= 26 Then Exit For
+                    ' The import stops at the limited-edition cap of 25 items, the placeholder
+                    ' row not counted.
+                    If DataGridView1.RowCount - If(DataGridView1.AllowUserToAddRows, 1, 0) >= 25 Then Exit For
                 End If
                 'Split the textline by the delimiter
                 Dim itemList() As String = Split(stringArray(counter), delimiter)
@@ -1836,9 +1838,11 @@ Public Class UDataView
                 DataGridView1.Rows.Add(row)
             Next 'counter
             'Add another blank row
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(0).Value = DataGridView1.Rows.Count
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(3).Value = My.Resources.Image16
-            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(5).Value = "Any"
+            If DataGridView1.AllowUserToAddRows Then
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(0).Value = DataGridView1.Rows.Count
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(3).Value = My.Resources.Image16
+                DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(5).Value = "Any"
+            End If
             'Deactivate add new row functionality on limited version
             If GlobalVariables.MyGlobalVariables.Limited Then
                 If DataGridView1.RowCount >= 26 Then Me.DataGridView1.AllowUserToAddRows = False
