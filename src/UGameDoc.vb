@@ -1,0 +1,166 @@
+Imports ZallaLor.RalraBex.EventArguments
+
+''' <summary>
+''' One open game: its data view, card sheet view and call sheet view, of which one is shown at a
+''' time.
+''' </summary>
+Public Class UGameDoc
+    Inherits UserControl
+
+#Region "Members"
+
+    ''' <summary>
+    ''' Each document gets the next number, so IDs are unique while the program runs.
+    ''' </summary>
+    Private Shared _lastID As Long
+
+    Private _id As Long
+    Private _index As Integer
+    Private _gameName As String = String.Empty
+    Private _gameType As String = String.Empty
+    Private _filePath As String = String.Empty
+    Private _viewIndex As Integer
+
+    Private WithEvents _toolStripViews As New ToolStrip
+    Private _panelViews As New Panel
+    Private _dataView As UDataView
+    Private _cardSheetView As UCardSheetView
+    Private _callSheetView As UCallSheetView
+
+    Public Event ViewChanged As EventHandler(Of ViewChangedEventArgs)
+
+    Public ReadOnly Property ID() As Long
+        Get
+            Return _id
+        End Get
+    End Property
+
+    Public Property Index() As Integer
+        Get
+            Return _index
+        End Get
+        Set(ByVal value As Integer)
+            _index = value
+        End Set
+    End Property
+
+    Public Property GameName() As String
+        Get
+            Return _gameName
+        End Get
+        Set(ByVal value As String)
+            _gameName = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' "classic", "vocab" or "math".
+    ''' </summary>
+    Public Property GameType() As String
+        Get
+            Return _gameType
+        End Get
+        Set(ByVal value As String)
+            _gameType = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The file the game was last saved to or opened from; empty for a new game.
+    ''' </summary>
+    Public Property FilePath() As String
+        Get
+            Return _filePath
+        End Get
+        Set(ByVal value As String)
+            _filePath = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 0 the data view, 1 the card sheet view, 2 the call sheet view.
+    ''' </summary>
+    Public ReadOnly Property ViewIndex() As Integer
+        Get
+            Return _viewIndex
+        End Get
+    End Property
+
+    Public ReadOnly Property DataView() As UDataView
+        Get
+            Return _dataView
+        End Get
+    End Property
+
+    Public ReadOnly Property CardSheetView() As UCardSheetView
+        Get
+            Return _cardSheetView
+        End Get
+    End Property
+
+    Public ReadOnly Property CallSheetView() As UCallSheetView
+        Get
+            Return _callSheetView
+        End Get
+    End Property
+
+#End Region
+
+    Public Sub New(ByVal gameName As String, ByVal gameType As String, ByVal activeItems As Integer)
+        MyBase.New()
+        _lastID += 1
+        _id = _lastID
+        Me.GameName = gameName
+        Me.GameType = gameType
+        Me.Dock = DockStyle.Fill
+
+        _dataView = New UDataView(gameName, gameType, activeItems)
+        _cardSheetView = New UCardSheetView(_dataView)
+        _callSheetView = New UCallSheetView(_dataView)
+
+        _toolStripViews.GripStyle = ToolStripGripStyle.Hidden
+        _toolStripViews.Items.Add("Data")
+        _toolStripViews.Items.Add("Card Sheets")
+        _toolStripViews.Items.Add("Call Sheet")
+        _panelViews.Dock = DockStyle.Fill
+        Me.Controls.Add(_panelViews)
+        Me.Controls.Add(_toolStripViews)
+
+        ShowView(0)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the view of the index and tells the listeners.
+    ''' </summary>
+    Public Sub ShowView(ByVal viewIndex As Integer)
+        Dim views() As Control = {_dataView, _cardSheetView, _callSheetView}
+
+        _viewIndex = viewIndex
+        For index As Integer = 0 To views.Length - 1
+            CType(_toolStripViews.Items(index), ToolStripButton).Checked = (index = viewIndex)
+        Next
+
+        ' Leaving the data view commits its edits, so the sheets are made from what is shown.
+        If viewIndex <> 0 Then _dataView.UpdateGameData()
+        _panelViews.Controls.Clear()
+        _panelViews.Controls.Add(views(viewIndex))
+        If viewIndex = 1 Then _cardSheetView.RefreshView()
+        If viewIndex = 2 Then _callSheetView.RefreshView()
+
+        RaiseEvent ViewChanged(Me, New ViewChangedEventArgs(viewIndex))
+    End Sub
+
+    Private Sub ToolStripViews_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles _toolStripViews.ItemClicked
+        ShowView(_toolStripViews.Items.IndexOf(e.ClickedItem))
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            _dataView.Dispose()
+            _cardSheetView.Dispose()
+            _callSheetView.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class

@@ -1,0 +1,62 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
+
+''' <summary>
+''' Message boxes and small helpers shared by the whole program.
+''' </summary>
+Module Utilities
+
+    Private Const MessageCaption As String = "Schoolhouse Bingo"
+
+    Public Sub ShowWarningMessage(ByVal message As String)
+        MessageBox.Show(message, MessageCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+    End Sub
+
+    Public Sub ShowErrorMessage(ByVal message As String)
+        MessageBox.Show(message, MessageCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Sub
+
+    Public Sub ShowInfoMessage(ByVal owner As IWin32Window, ByVal message As String)
+        MessageBox.Show(owner, message, MessageCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the address in the system's web browser, or tells the user when no browser could be
+    ''' started.
+    ''' </summary>
+    Public Sub OpenInBrowser(ByVal owner As IWin32Window, ByVal address As Uri)
+        Try
+            Process.Start(address.AbsoluteUri)
+        Catch ex As Exception When TypeOf ex Is System.ComponentModel.Win32Exception _
+            OrElse TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is InvalidOperationException
+            MessageBox.Show(owner, "The web browser could not be started to open " & address.AbsoluteUri & ". Reason: " & ex.Message, _
+                            MessageCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns an independent copy of a serializable object, such as PrinterSettings, by
+    ''' serializing it and reading it back.
+    ''' </summary>
+    Public Function DeepClone(ByVal obj As Object) As Object
+        Using stream As New MemoryStream
+            Dim formatter As New BinaryFormatter
+            formatter.Serialize(stream, obj)
+            stream.Position = 0
+            Return formatter.Deserialize(stream)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Lets the message loop run for the given time, so that a window just closed (such as a
+    ''' file dialog) is gone from the screen before long work starts.
+    ''' </summary>
+    Public Sub PauseForEvents(ByVal milliseconds As Integer)
+        Dim pauseEnd As Date = Date.Now.AddMilliseconds(milliseconds)
+        Do While Date.Now < pauseEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+End Module
