@@ -169,8 +169,13 @@ Namespace Keyoti.RapidSpell
                 If candidate.IndexOf("'"c) >= 0 AndAlso lower.IndexOf("'"c) < 0 Then Continue For
                 Dim distance As Integer = EditDistance(lower, candidate.ToLower)
                 If distance <= 2 Then
-                    ' Same first letter ranks before other words at the same distance.
-                    Dim rank As Integer = distance * 2 - If(candidate.ToLower()(0) = lower(0), 1, 0)
+                    ' At the same distance, words with the same first letter come first, then
+                    ' those with the same letters (two swapped), and names last for a word that
+                    ' is not one.
+                    Dim rank As Integer = distance * 4
+                    If Char.ToLower(candidate(0)) = lower(0) Then rank -= 2
+                    If String.Concat(candidate.ToLower.OrderBy(Function(c) c)) = String.Concat(lower.OrderBy(Function(c) c)) Then rank -= 1
+                    If Char.IsUpper(candidate(0)) AndAlso Not Char.IsUpper(badWord(0)) Then rank += 1
                     found.Add(New KeyValuePair(Of Integer, String)(rank, candidate))
                 End If
             Next

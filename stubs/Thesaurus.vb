@@ -142,12 +142,13 @@ Namespace Keyoti.Thesaurus.Windows
                         Dim note As Integer = field.IndexOf(" (")
                         If field.EndsWith("(antonym)") Then Continue For
                         Dim term As String = If(note > 0, field.Substring(0, note), field)
-                        If term.ToLower = word.ToLower OrElse result.Contains(term) OrElse related.Contains(term) Then Continue For
-                        If note > 0 Then related.Add(term) Else result.Add(term)
+                        If term.ToLower = word.ToLower Then Continue For
+                        Dim list As List(Of String) = If(note > 0, related, result)
+                        If Not list.Contains(term) Then list.Add(term)
                     Next
                 Next
             End Using
-            result.AddRange(related)
+            result.AddRange(related.Where(Function(term) Not result.Contains(term)))
             Return result
         End Function
 
