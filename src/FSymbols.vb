@@ -9,7 +9,7 @@ Public Class FSymbols
     ''' </summary>
     Private Const SymbolSet As String = "±×÷≠≈≤≥°½¼¾²³√∞πΩµ∑∆∠⊥∥%‰" &
         "áàâäãåçéèêëíìîïñóòôöõúùûüýÿßæœÁÀÂÄÇÉÈÊËÍÎÏÑÓÔÖÚÙÛÜ" &
-        "¿¡«»“”‘’–—…•·§¶©®™€£¥¢←→↑↓↔♠♣♥♦★☆✓"
+        "¿¡«»" & ChrW(&H201C) & ChrW(&H201D) & "‘’–—…•·§¶©®™€£¥¢←→↑↓↔♠♣♥♦★☆✓"
 
     Private _symbols As String = String.Empty
 

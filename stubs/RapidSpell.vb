@@ -424,6 +424,13 @@ Namespace Keyoti.RapidSpell
     ''' </summary>
     Public Class AYTTextBox
         Inherits DataGridViewTextBoxEditingControl
+
+        Public Sub New()
+            MyBase.New()
+            ' Mono gives every TextBox a built-in menu that would show instead of the
+            ' ContextMenuStrip the program sets.
+            Me.ContextMenu = Nothing
+        End Sub
     End Class
 
 End Namespace
@@ -458,6 +465,20 @@ Namespace Keyoti.RapidSpell.Grid
                 Return GetType(AYTTextBox)
             End Get
         End Property
+
+        ''' <summary>
+        ''' Fills the grid's editing box, the AYTTextBox made from EditType, with the cell's text
+        ''' and style. (Mono's text box cell would put a plain box of its own in its place.)
+        ''' </summary>
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            Dim box As AYTTextBox = DirectCast(Me.DataGridView.EditingControl, AYTTextBox)
+            box.BorderStyle = BorderStyle.None
+            box.Multiline = False
+            box.MaxLength = Me.MaxInputLength
+            box.Text = If(initialFormattedValue Is Nothing, String.Empty, initialFormattedValue.ToString)
+            box.ApplyCellStyleToEditingControl(dataGridViewCellStyle)
+            box.PrepareEditingControlForEdit(True)
+        End Sub
     End Class
 
     ''' <summary>
@@ -514,8 +535,8 @@ Namespace Keyoti.RapidSpell.Grid
             area.Y += e.CellStyle.Padding.Top + 1
             area.Width -= e.CellStyle.Padding.Horizontal + 4
             area.Height -= e.CellStyle.Padding.Vertical + 2
-            Using format As New StringFormat
-                If e.CellStyle.WrapMode <> DataGridViewTriState.True Then format.FormatFlags = StringFormatFlags.NoWrap
+            ' The grid draws cell text on one line.
+            Using format As New StringFormat(StringFormatFlags.NoWrap)
                 Select Case e.CellStyle.Alignment
                     Case DataGridViewContentAlignment.TopLeft, DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.TopRight
                         format.LineAlignment = StringAlignment.Near
@@ -529,7 +550,7 @@ Namespace Keyoti.RapidSpell.Grid
                     format.SetMeasurableCharacterRanges(New CharacterRange() {New CharacterRange(span(0), span(1))})
                     For Each region As Region In e.Graphics.MeasureCharacterRanges(text, e.CellStyle.Font, area, format)
                         Dim box As RectangleF = region.GetBounds(e.Graphics)
-                        If box.Width > 0 Then DrawWave(e.Graphics, _rapidSpellAsYouType.UnderlineColor, box.Left, box.Right, box.Bottom)
+                        If box.Width > 0 AndAlso box.Right <= area.Right Then DrawWave(e.Graphics, _rapidSpellAsYouType.UnderlineColor, box.Left, box.Right, box.Bottom)
                         region.Dispose()
                     Next
                 Next
