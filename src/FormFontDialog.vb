@@ -63,7 +63,7 @@ Public Class FormFontDialog
         ListBoxFamily.SetBounds(10, 10, 220, 180)
         ListBoxFamily.Sorted = True
         For Each family As FontFamily In FontFamily.Families
-            ListBoxFamily.Items.Add(family.Name)
+            If Not ListBoxFamily.Items.Contains(family.Name) Then ListBoxFamily.Items.Add(family.Name)
         Next
 
         NumericUpDownSize.SetBounds(240, 10, 70, 22)

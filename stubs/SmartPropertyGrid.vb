@@ -735,7 +735,7 @@ Namespace VisualHint.SmartPropertyGrid
 
         Friend ReadOnly Property LineHeight() As Integer
             Get
-                Return Me.Font.Height + 8
+                Return Me.Font.Height + 10
             End Get
         End Property
 
@@ -898,7 +898,8 @@ Namespace VisualHint.SmartPropertyGrid
                     Dim button As New Button
                     button.Text = "..."
                     button.Dock = DockStyle.Right
-                    button.Width = 24
+                    button.Width = 28
+                    button.BackColor = SystemColors.Control
                     AddHandler button.Click, AddressOf Button_Click
                     AddEditor(button)
                 End If
