@@ -59,4 +59,27 @@ Module Utilities
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Turns text with fraction markup into the labels of one line. A fraction is written
+    ''' "&lt;f&gt;numerator/denominator&lt;/f&gt;" and the text around it stays as it is, so
+    ''' "1 &lt;f&gt;3/4&lt;/f&gt;" gives the label "1 " and the fraction 3 over 4 (the form that
+    ''' FractionsDecimalsGame writes). A fraction without "/" is shown as plain text.
+    ''' </summary>
+    Public Function GetLabelsFromText(ByVal text As String, ByVal font As Font, ByVal color As Color) As XLabelCollection
+        Dim labels As New XLabelCollection
+        Dim pieces() As String = System.Text.RegularExpressions.Regex.Split(text, "<f>(.*?)</f>")
+        ' Split keeps the captured fraction between the pieces of text around it, so the odd
+        ' positions hold the fractions.
+        For index As Integer = 0 To pieces.Length - 1
+            Dim piece As String = pieces(index)
+            Dim slash As Integer = piece.IndexOf("/"c)
+            If index Mod 2 = 1 AndAlso slash >= 0 Then
+                labels.Add(New XLabel(piece.Substring(0, slash).Trim, piece.Substring(slash + 1).Trim, font, color))
+            ElseIf piece <> String.Empty Then
+                labels.Add(New XLabel(piece, font, color))
+            End If
+        Next
+        Return labels
+    End Function
+
 End Module
