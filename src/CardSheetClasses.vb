@@ -408,7 +408,7 @@ Public Class CardPage
                 ' Numbers are given column by column. With 2 columns of 3 rows, the first column
                 ' gets 1, 2 and 3, and the second column gets 4, 5 and 6.
                 cardNumbering = cardNumbering + 1
-                objCardTable = New CardTable(0, intColumns, intRows, _
+                objCardTable = New CardTable(Me.CardTables.Count, intColumns, intRows, _
                 objColumnCell.Top, _
                 objColumnCell.Left, _
                 objColumnCell.Height - intPadding, _
