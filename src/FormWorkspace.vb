@@ -113,4 +113,42 @@ Public Class FormWorkspace
 
 #End Region
 
+#Region "Printing"
+
+    ''' <summary>
+    ''' Opens the print dialog for the game, then prints its card sheets and its call sheet pages,
+    ''' each as many times as the dialog says, on the printers chosen there.
+    ''' </summary>
+    Public Sub PrintGame(ByVal gameDoc As UGameDoc)
+        Using cardSheetDocument As Printing.PrintDocument = gameDoc.CardSheetView.CreatePrintDocument(), _
+            callSheetDocument As Printing.PrintDocument = gameDoc.CallSheetView.CreatePrintDocument(), _
+            printDialog As New FormPrintDialog
+
+            AddHandler printDialog.OnCardSheetPrinterChanged, _
+                Sub(sender As Object, e As EventArguments.PrinterChangeEventArgs) SetPrinter(cardSheetDocument, e.PrinterSettings)
+            AddHandler printDialog.OnCallSheetPrinterChanged, _
+                Sub(sender As Object, e As EventArguments.PrinterChangeEventArgs) SetPrinter(callSheetDocument, e.PrinterSettings)
+            printDialog.PrepareDialog(cardSheetDocument, callSheetDocument)
+
+            If printDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                For copy As Integer = 1 To printDialog.CardSheetCopies
+                    cardSheetDocument.Print()
+                Next
+                For copy As Integer = 1 To printDialog.CallSheetCopies
+                    callSheetDocument.Print()
+                Next
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Puts the printer chosen in the print dialog, with its page settings, into the document.
+    ''' </summary>
+    Private Shared Sub SetPrinter(ByVal document As Printing.PrintDocument, ByVal settings As Printing.PrinterSettings)
+        document.PrinterSettings = settings
+        document.DefaultPageSettings = settings.DefaultPageSettings
+    End Sub
+
+#End Region
+
 End Class

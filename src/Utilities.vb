@@ -36,12 +36,18 @@ Module Utilities
 
     ''' <summary>
     ''' Returns an independent copy of a serializable object, such as PrinterSettings, by
-    ''' serializing it and reading it back.
+    ''' serializing it and reading it back, or by its Clone where it cannot be serialized.
     ''' </summary>
     Public Function DeepClone(ByVal obj As Object) As Object
         Using stream As New MemoryStream
             Dim formatter As New BinaryFormatter
-            formatter.Serialize(stream, obj)
+            Try
+                formatter.Serialize(stream, obj)
+            Catch ex As Runtime.Serialization.SerializationException When TypeOf obj Is ICloneable
+                ' Mono's PrinterSettings holds members that cannot be serialized; its Clone makes
+                ' the independent copy instead.
+                Return CType(obj, ICloneable).Clone()
+            End Try
             stream.Position = 0
             Return formatter.Deserialize(stream)
         End Using
