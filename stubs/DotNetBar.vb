@@ -372,7 +372,7 @@ Namespace DevComponents.DotNetBar
         End Sub
 
         Public Property Name As String = String.Empty
-        Public Overridable Property Text As String = String.Empty
+        Public Property Text As String = String.Empty
 
         ''' <summary>
         ''' Hidden items take no room; a change lays out the control that shows the item again.
@@ -395,18 +395,9 @@ Namespace DevComponents.DotNetBar
         End Property
 
         ''' <summary>
-        ''' The item whose SubItems hold this one, or Nothing.
-        ''' </summary>
-        Public ReadOnly Property Parent() As BaseItem
-            Get
-                Return _parent
-            End Get
-        End Property
-
-        ''' <summary>
         ''' The control that shows this item, found through the parent items.
         ''' </summary>
-        Public ReadOnly Property ContainerControl() As Control
+        Friend ReadOnly Property ContainerControl() As Control
             Get
                 If _hostControl IsNot Nothing Then Return _hostControl
                 If _parent IsNot Nothing Then Return _parent.ContainerControl
@@ -422,7 +413,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>
         ''' Lays out and repaints the control that shows this item.
         ''' </summary>
-        Public Sub Refresh()
+        Friend Sub Refresh()
             Dim host As Control = ContainerControl
             If host IsNot Nothing Then
                 host.PerformLayout()
@@ -430,12 +421,8 @@ Namespace DevComponents.DotNetBar
             End If
         End Sub
 
-        Public Sub RaiseClick()
-            OnClick(EventArgs.Empty)
-        End Sub
-
-        Protected Overridable Sub OnClick(ByVal e As EventArgs)
-            RaiseEvent Click(Me, e)
+        Friend Sub RaiseClick()
+            RaiseEvent Click(Me, EventArgs.Empty)
         End Sub
     End Class
 
@@ -466,13 +453,6 @@ Namespace DevComponents.DotNetBar
             MyBase.InsertItem(index, item)
             item.SetOwner(_ownerItem, _ownerControl)
             item.Refresh()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            Dim item As BaseItem = Me(index)
-            MyBase.RemoveItem(index)
-            item.Refresh()
-            item.SetOwner(Nothing, Nothing)
         End Sub
     End Class
 

@@ -61,18 +61,6 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property ImeMode As ImeMode = ImeMode.NoControl
         Public Property RightToLeft As RightToLeft = RightToLeft.No
         Public Property Style As DevComponents.DotNetBar.eDotNetBarStyle = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
-
-        Public Overrides Function Clone() As Object
-            Dim copy As DataGridViewComboBoxExColumn = DirectCast(MyBase.Clone(), DataGridViewComboBoxExColumn)
-            copy.DisplayMember = Me.DisplayMember
-            copy.DropDownHeight = Me.DropDownHeight
-            copy.IntegralHeight = Me.IntegralHeight
-            copy.ItemHeight = Me.ItemHeight
-            copy.ImeMode = Me.ImeMode
-            copy.RightToLeft = Me.RightToLeft
-            copy.Style = Me.Style
-            Return copy
-        End Function
     End Class
 
     ''' <summary>
