@@ -198,7 +198,7 @@ Public Class AdditionGame : Inherits Game
                     For overflowCounter = 0 To 100
                         addend1Number.GeneratedValue = Math.Utilities.GetRandomLong(overflowAddend1Low, overflowAddend1High, addend1Distribution, addend1Range)
                         'Generate Addend 2.
-                        addend2Number.GeneratedValue = Math.Utilities.GetRandomLong(overflowAddend2Low, overflowAddend2High, addend1Distribution, addend1Range)
+                        addend2Number.GeneratedValue = Math.Utilities.GetRandomLong(overflowAddend2Low, overflowAddend2High, addend2Distribution, addend2Range)
 
                         ' Both bounds are inclusive. With a minimum of 10 and a maximum of 20,
                         ' the pairs 4 + 6 and 15 + 5 are accepted, but 15 + 6 is not.

@@ -46,7 +46,7 @@ Public Class AdvancedDivisionGame
 
     Dim _currency As Boolean
     <System.ComponentModel.Browsable(True)> _
-    <PropertyValueDisplayedAs(New String() {"Normal", "Balanced"})> _
+    <PropertyValueDisplayedAs(New String() {"", ""})> _
     Public Property Currency() As Boolean
         Get
             Return Me._currency

@@ -230,12 +230,11 @@ Public Class AdvancedSubtractionGame
             generatedSet.Groups.Add(newGroup)
         Next
 
-        ' The Long ranges are narrowed to Integer here; CInt raises OverflowException for values
-        ' beyond plus or minus 2,147,483,647, although the grid accepts up to 16 digits.
-        Dim minuendRangeLow As Integer = CInt(Minuend.RangeLow)
-        Dim subtrahendRangeLow As Integer = CInt(Subtrahend.RangeLow)
-        Dim minuendRangeHigh As Integer = CInt(Minuend.RangeHigh)
-        Dim subtrahendRangeHigh As Integer = CInt(Subtrahend.RangeHigh)
+        ' The ranges stay Long, so the 16 digits the grid accepts are kept.
+        Dim minuendRangeLow As Long = Minuend.RangeLow
+        Dim subtrahendRangeLow As Long = Subtrahend.RangeLow
+        Dim minuendRangeHigh As Long = Minuend.RangeHigh
+        Dim subtrahendRangeHigh As Long = Subtrahend.RangeHigh
 
         Dim minuendDistribution As DistributionEnumeration = Minuend.Distribution
         Dim subtrahendDistribution As DistributionEnumeration = Subtrahend.Distribution
@@ -256,10 +255,10 @@ Public Class AdvancedSubtractionGame
 
         ' Built after the negative-difference adjustment so the range tables match the adjusted
         ' minuend bounds.
-        Dim minuendRangeValues As TCollection(Of DigitRange) = Utilities.SetRanges(minuendRangeLow, minuendRangeHigh)
-        Dim subtrahendRangeValues As TCollection(Of DigitRange) = Utilities.SetRanges(subtrahendRangeLow, subtrahendRangeHigh)
+        Dim minuendRangeValues As TCollection(Of DigitRange) = Math.Utilities.SetRanges(minuendRangeLow, minuendRangeHigh)
+        Dim subtrahendRangeValues As TCollection(Of DigitRange) = Math.Utilities.SetRanges(subtrahendRangeLow, subtrahendRangeHigh)
 
-        Dim decimalsArray As Integer() = Utilities.GetDecimalPlaces(Decimals, 100)
+        Dim decimalsArray As Integer() = Math.Utilities.GetDecimalPlaces(Decimals, 100)
 
         'Keep tabs on the number of duplicates.
         Dim duplicatesCounter As Integer
@@ -285,8 +284,8 @@ Public Class AdvancedSubtractionGame
                     ' up to 101 draws.
                     Dim innerCounter As Integer = 0
                     Do
-                        firstNumber.GeneratedValue = Utilities.GetRandomLong(minuendRangeLow, minuendRangeHigh, minuendDistribution, minuendRangeValues)
-                        secondNumber.GeneratedValue = Utilities.GetRandomLong(subtrahendRangeLow, subtrahendRangeHigh, subtrahendDistribution, subtrahendRangeValues)
+                        firstNumber.GeneratedValue = Math.Utilities.GetRandomLong(minuendRangeLow, minuendRangeHigh, minuendDistribution, minuendRangeValues)
+                        secondNumber.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendRangeLow, subtrahendRangeHigh, subtrahendDistribution, subtrahendRangeValues)
                         If firstNumber.GeneratedValue - secondNumber.GeneratedValue < 0 Then
                             ' On the 100th failed draw the minuend is set equal to the subtrahend,
                             ' giving a difference of zero; innerCounter then reaches 101 and the
@@ -299,7 +298,7 @@ Public Class AdvancedSubtractionGame
                     Loop Until innerCounter > 100
 
                     'Set random decimal places for Number.
-                    firstNumber.DecimalPlaces = decimalsArray(Utilities.GetDecimalCounter())
+                    firstNumber.DecimalPlaces = decimalsArray(Math.Utilities.GetDecimalCounter())
 
                     'Build divisor.
                     Dim divisor As Decimal = CDec(System.Math.Pow(0.1, CType(firstNumber.DecimalPlaces, Double)))
@@ -308,7 +307,7 @@ Public Class AdvancedSubtractionGame
                     Dim value As Decimal = CDec(firstNumber.GeneratedValue) * divisor
 
                     'Note that we limit to 50 cycles in case the ranges are too close together to generate a non-negative solution.
-                    Dim innerCounter2 As Integer
+                    Dim innerCounter2 As Integer = 0
                     Dim value2 As Decimal
                     ' Only the subtrahend's decimal places are redrawn; the minuend keeps the
                     ' places chosen above. Example: minuend 345 with 2 places is 3.45; subtrahend
@@ -316,7 +315,7 @@ Public Class AdvancedSubtractionGame
                     ' is accepted.
                     Do
                         'Set random decimal places for Number.
-                        secondNumber.DecimalPlaces = decimalsArray(Utilities.GetDecimalCounter())
+                        secondNumber.DecimalPlaces = decimalsArray(Math.Utilities.GetDecimalCounter())
 
                         'Build divisor.
                         divisor = CDec(System.Math.Pow(0.1, CType(secondNumber.DecimalPlaces, Double)))
@@ -329,12 +328,12 @@ Public Class AdvancedSubtractionGame
                 Else
                     ' With negatives allowed, each number is drawn once and no ordering between
                     ' them is checked.
-                    firstNumber.GeneratedValue = Utilities.GetRandomLong(minuendRangeLow, minuendRangeHigh, minuendDistribution, minuendRangeValues)
-                    secondNumber.GeneratedValue = Utilities.GetRandomLong(subtrahendRangeLow, subtrahendRangeHigh, subtrahendDistribution, subtrahendRangeValues)
+                    firstNumber.GeneratedValue = Math.Utilities.GetRandomLong(minuendRangeLow, minuendRangeHigh, minuendDistribution, minuendRangeValues)
+                    secondNumber.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendRangeLow, subtrahendRangeHigh, subtrahendDistribution, subtrahendRangeValues)
 
                     'Set random decimal places for Number.
-                    firstNumber.DecimalPlaces = decimalsArray(Utilities.GetDecimalCounter())
-                    secondNumber.DecimalPlaces = decimalsArray(Utilities.GetDecimalCounter())
+                    firstNumber.DecimalPlaces = decimalsArray(Math.Utilities.GetDecimalCounter())
+                    secondNumber.DecimalPlaces = decimalsArray(Math.Utilities.GetDecimalCounter())
                 End If
                 'Set rounding for Numbers.
                 firstNumber.Rounded = Minuend.Round
@@ -394,7 +393,7 @@ Public Class AdvancedSubtractionGame
             If numberItem.Rounded = True Then
                 ' Rounding is applied to GeneratedValue; an unrounded number keeps GeneratedValue
                 ' unchanged as its ModifiedValue.
-                numberItem.ModifiedValue = CDec(Utilities.RoundToHighestValue(numberItem.GeneratedValue))
+                numberItem.ModifiedValue = CDec(Math.Utilities.RoundToHighestValue(numberItem.GeneratedValue))
             Else
                 numberItem.ModifiedValue = CDec(numberItem.GeneratedValue)
             End If
@@ -417,7 +416,7 @@ Public Class AdvancedSubtractionGame
         numberGroup.Solution.DecimalValue = numberGroup.Numbers(0).DecimalValue - numberGroup.Numbers(1).DecimalValue
         ' The difference above reads DecimalValue from both operands, so FormatNumbers must run on
         ' the group before this sub.
-        numberGroup.Solution.DecimalPlaces = Utilities.GetNumberOfDecimalPlaces(numberGroup.Solution.DecimalValue)
+        numberGroup.Solution.DecimalPlaces = Math.Utilities.GetNumberOfDecimalPlaces(numberGroup.Solution.DecimalValue)
         ' Unlike the operands, which are padded in FormatNumbers, the answer is not padded, and
         ' its places come from the difference itself. Example: 3.45 - 1.20 = 2.25 gives two
         ' places.

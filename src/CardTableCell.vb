@@ -687,10 +687,10 @@ Public Class CardTableCell
         ' Uses math angles, where 0 degrees points to 3 o'clock and angles run counterclockwise. Y
         ' is subtracted because screen Y grows downward, so 90 degrees at radius 10 around (50,
         ' 50) gives (50, 40).
-        Dim myRadians As Double = Degrees * (Math.PI / 180)
+        Dim myRadians As Double = Degrees * (System.Math.PI / 180)
         Dim myPoint As Point = New Point
-        myPoint.X = CInt(Center.X + Math.Round(Radius * Math.Cos(myRadians)))
-        myPoint.Y = CInt(Center.Y - Math.Round(Radius * Math.Sin(myRadians)))
+        myPoint.X = CInt(Center.X + System.Math.Round(Radius * System.Math.Cos(myRadians)))
+        myPoint.Y = CInt(Center.Y - System.Math.Round(Radius * System.Math.Sin(myRadians)))
         Return myPoint
     End Function
 

@@ -81,7 +81,7 @@ Public Class DividendProperties
 
     Dim _round As Boolean
     <System.ComponentModel.Browsable(True)> _
-    <PropertyValueDisplayedAs(New String() {"Normal", "Balanced"})> _
+    <PropertyValueDisplayedAs(New String() {"", ""})> _
     Public Property Round() As Boolean
         Get
             Return Me._round

@@ -206,8 +206,8 @@ Public Class SubtractionGame : Inherits Game
                         Else
                             ' Here the subtrahend's top is at or below the minuend. For
                             ' example, a minuend of 15 with range high 9 gives bounds of 6 to
-                            ' 9.
-                            subtrahendHigh = CInt(number1.GeneratedValue - rangeHigh2)
+                            ' 9; the low bound is kept within the subtrahend's range low and high.
+                            subtrahendHigh = NumberSet.CheckMinValue(System.Math.Max(number1.GeneratedValue - rangeHigh2, rangeLow2), rangeHigh2)
                             subtrahendLow = rangeHigh2
                         End If
                         ' This narrows the bounds so the difference cannot exceed the maximum.
