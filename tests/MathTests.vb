@@ -182,7 +182,7 @@ Public Class MathTests
         Dim places As New HashSet(Of Integer)
         For Each item As GameDataItem In Acquire(game, 50)
             Dim values As Decimal() = Operands(item.Clue)
-            places.Add(Utilities.GetNumberOfDecimalPlaces(values(1)))
+            places.Add(Math.Utilities.GetNumberOfDecimalPlaces(values(1)))
             Assert.Matches("^[1-9]$", item.Clue.Split(" "c)(0).Replace(".", "").Trim("0"c))
             Assert.Equal(values(0) + values(1), Parse(item.Answer))
         Next
@@ -369,22 +369,22 @@ Public Class MathTests
     ''' </summary>
     <Fact>
     Public Sub GetRandomLongHonoursBoundsAndBalancesBands()
-        Dim wide As TCollection(Of DigitRange) = Utilities.SetRanges(1, 1000)
+        Dim wide As TCollection(Of DigitRange) = Math.Utilities.SetRanges(1, 1000)
         Assert.Equal(4, wide.Count)
         Assert.Equal(100L, wide(2).RangeLow)
         Assert.Equal(999L, wide(2).RangeHigh)
         Dim seen As New HashSet(Of Long)
         For i As Integer = 1 To 300
-            seen.Add(Utilities.GetRandomLong(5, 7, DistributionEnumeration.Balanced, wide))
-            seen.Add(Utilities.GetRandomLong(12, 10, DistributionEnumeration.Normal, wide))
+            seen.Add(Math.Utilities.GetRandomLong(5, 7, DistributionEnumeration.Balanced, wide))
+            seen.Add(Math.Utilities.GetRandomLong(12, 10, DistributionEnumeration.Normal, wide))
         Next
         Assert.Equal(New Long() {5, 6, 7, 10, 11, 12}, seen.OrderBy(Function(v) v).ToArray())
 
-        Dim ranges As TCollection(Of DigitRange) = Utilities.SetRanges(1, 9999)
+        Dim ranges As TCollection(Of DigitRange) = Math.Utilities.SetRanges(1, 9999)
         For Each distribution As DistributionEnumeration In New DistributionEnumeration() {DistributionEnumeration.Normal, DistributionEnumeration.Balanced}
             Dim bands(4) As Integer
             For i As Integer = 1 To 4000
-                bands(Utilities.GetRandomLong(1, 9999, distribution, ranges).ToString(CultureInfo.InvariantCulture).Length) += 1
+                bands(Math.Utilities.GetRandomLong(1, 9999, distribution, ranges).ToString(CultureInfo.InvariantCulture).Length) += 1
             Next
             If distribution = DistributionEnumeration.Normal Then
                 Assert.True(bands(4) > 3400, "Normal four-digit: " & bands(4))
@@ -395,7 +395,7 @@ Public Class MathTests
             End If
         Next
 
-        Dim negative As TCollection(Of DigitRange) = Utilities.SetRanges(-50, 5)
+        Dim negative As TCollection(Of DigitRange) = Math.Utilities.SetRanges(-50, 5)
         Assert.Equal(New Long() {-50, -10, -9, -1, 0, 5}, negative.SelectMany(Function(r) New Long() {r.RangeLow, r.RangeHigh}).ToArray())
     End Sub
 
@@ -458,24 +458,24 @@ Public Class MathTests
     ''' </summary>
     <Fact>
     Public Sub UtilitiesReadDecimalPlacesAndShuffle()
-        Dim places As Integer() = Utilities.GetDecimalPlaces("0|2", 100)
+        Dim places As Integer() = Math.Utilities.GetDecimalPlaces("0|2", 100)
         Assert.Equal(100, places.Length)
         Assert.Equal(50, places.Count(Function(p) p = 2))
         Assert.Equal(50, places.Count(Function(p) p = 0))
-        Assert.All(Utilities.GetDecimalPlaces("0", 100), Sub(p) Assert.Equal(0, p))
-        Assert.All(Utilities.AcquireDecimalMultipliers("3", 100), Sub(m) Assert.Equal(0.001D, m))
-        Assert.InRange(Utilities.GetDecimalCounter(), 0, 99)
+        Assert.All(Math.Utilities.GetDecimalPlaces("0", 100), Sub(p) Assert.Equal(0, p))
+        Assert.All(Math.Utilities.AcquireDecimalMultipliers("3", 100), Sub(m) Assert.Equal(0.001D, m))
+        Assert.InRange(Math.Utilities.GetDecimalCounter(), 0, 99)
 
-        Assert.Equal(200L, Utilities.RoundToHighestValue(289))
-        Assert.Equal(-200L, Utilities.RoundToHighestValue(-289))
-        Assert.Equal(7L, Utilities.RoundToHighestValue(7))
-        Assert.Equal(0, Utilities.GetNumberOfDecimalPlaces(3.0D))
-        Assert.Equal(3, Utilities.GetNumberOfDecimalPlaces(3.375D))
+        Assert.Equal(200L, Math.Utilities.RoundToHighestValue(289))
+        Assert.Equal(-200L, Math.Utilities.RoundToHighestValue(-289))
+        Assert.Equal(7L, Math.Utilities.RoundToHighestValue(7))
+        Assert.Equal(0, Math.Utilities.GetNumberOfDecimalPlaces(3.0D))
+        Assert.Equal(3, Math.Utilities.GetNumberOfDecimalPlaces(3.375D))
 
-        Dim values As Integer() = Utilities.GetRandomIntegerArray("1|2|9", 100)
+        Dim values As Integer() = Math.Utilities.GetRandomIntegerArray("1|2|9", 100)
         Assert.Equal(100, values.Length)
         Assert.Equal(New Integer() {1, 2, 9}, values.Distinct().OrderBy(Function(v) v).ToArray())
-        Dim rows As TCollection(Of Integer) = Utilities.GetRandomizedIntegers(30)
+        Dim rows As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(30)
         Assert.Equal(Enumerable.Range(0, 30).ToArray(), rows.OrderBy(Function(v) v).ToArray())
         Assert.NotEqual(Enumerable.Range(0, 30).ToArray(), rows.ToArray())
     End Sub
