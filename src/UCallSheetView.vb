@@ -92,11 +92,14 @@ Public Class UCallSheetView
 #Region "Pages"
 
     ''' <summary>
-    ''' Called when the view is shown: rebuilds the pages when the data view says its data changed.
+    ''' Called when the view is shown: lays the pages out again when the data view says its data
+    ''' changed, and draws them at the call sheet zoom.
     ''' </summary>
     Public Sub RefreshView()
         If _dataView.CallSheetMustRedraw Then
             BuildPages()
+        Else
+            ShowPages()
         End If
     End Sub
 
@@ -104,9 +107,15 @@ Public Class UCallSheetView
     ''' Lays the active items out on pages again and draws them.
     ''' </summary>
     Private Sub BuildPages()
-        _pages.LayOut(_dataView.AcquireActiveGameData(), _callSheetProperties, GetInnerPageDimensions())
+        Using activeItems As GameDataCollection = _dataView.AcquireActiveGameData()
+            _pages.LayOut(activeItems, _callSheetProperties, _
+                UCardSheetView.GetInnerPageDimensions(_callSheetProperties.PageSettings))
+        End Using
         _dataView.CallSheetMustRedraw = False
+        ShowPages()
+    End Sub
 
+    Private Sub ShowPages()
         Dim zoom As Single = GetZoom()
         Dim paper As Size = GetPaperSize()
         _pictureBoxPages.Size = New Size(CInt(paper.Width * zoom) + 2 * PageGap, _
@@ -118,26 +127,8 @@ Public Class UCallSheetView
         Return CSng(FormWorkspace.AppSettings.ZoomCallSheet / 100)
     End Function
 
-    ''' <summary>
-    ''' The paper in page units (1/100 inch), turned for landscape.
-    ''' </summary>
     Private Function GetPaperSize() As Size
-        Dim settings As MyPageSettings = _callSheetProperties.PageSettings
-        If settings.Landscape Then
-            Return New Size(settings.PaperHeight, settings.PaperWidth)
-        End If
-        Return New Size(settings.PaperWidth, settings.PaperHeight)
-    End Function
-
-    ''' <summary>
-    ''' The paper less its margins.
-    ''' </summary>
-    Private Function GetInnerPageDimensions() As PageDimensions
-        Dim settings As MyPageSettings = _callSheetProperties.PageSettings
-        Dim paper As Size = GetPaperSize()
-        Return New PageDimensions(settings.MarginLeft, settings.MarginTop, _
-            paper.Width - settings.MarginLeft - settings.MarginRight, _
-            paper.Height - settings.MarginTop - settings.MarginBottom)
+        Return UCardSheetView.GetPaperSize(_callSheetProperties.PageSettings)
     End Function
 
     Private Sub PictureBoxPages_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles _pictureBoxPages.Paint
