@@ -467,6 +467,20 @@ Namespace Keyoti.RapidSpell.Grid
         End Property
 
         ''' <summary>
+        ''' A value set while the cell is being edited goes into its editing box as well, so that
+        ''' ending the edit keeps it.
+        ''' </summary>
+        Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+            Dim result As Boolean = MyBase.SetValue(rowIndex, value)
+            If Me.DataGridView IsNot Nothing AndAlso Me.DataGridView.CurrentCell Is Me AndAlso Me.DataGridView.IsCurrentCellInEditMode Then
+                Dim box As AYTTextBox = TryCast(Me.DataGridView.EditingControl, AYTTextBox)
+                Dim text As String = If(value Is Nothing, String.Empty, value.ToString)
+                If box IsNot Nothing AndAlso box.Text <> text Then box.Text = text
+            End If
+            Return result
+        End Function
+
+        ''' <summary>
         ''' Fills the grid's editing box, the AYTTextBox made from EditType, with the cell's text
         ''' and style. (Mono's text box cell would put a plain box of its own in its place.)
         ''' </summary>

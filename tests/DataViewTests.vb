@@ -1,0 +1,404 @@
+Imports System.IO
+Imports System.Linq
+Imports System.Reflection
+Imports Keyoti.RapidSpell
+
+''' <summary>
+''' The data view's item commands, imports, pictures, symbols, spelling and thesaurus, run as the
+''' main window runs them (the command's Execute). The dialogs they open are answered by the steps
+''' given to RunWithDialogs.
+''' </summary>
+Public Class DataViewTests
+    Implements IDisposable
+
+    Private ReadOnly _configHome As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+    Private ReadOnly _tempFolder As String = Path.Combine(Path.GetTempPath(), "dataview" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        ' The user dictionary and settings go to a folder of the test's own.
+        Directory.CreateDirectory(_tempFolder)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _tempFolder)
+
+        ' The program looks for Dictionaries beside the running program, which under the test
+        ' runner is the runner's own folder; the build put them beside the tests.
+        Dim dictionaries As String = Path.Combine(Application.StartupPath, "Dictionaries")
+        If Not Directory.Exists(dictionaries) Then
+            Dim built As String() = Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dictionaries"))
+            Directory.CreateDirectory(dictionaries)
+            For Each dictionary As String In built
+                File.Copy(dictionary, Path.Combine(dictionaries, Path.GetFileName(dictionary)))
+            Next
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SpellingUtilities.IgnoreList.Clear()
+        SpellingUtilities.ChangeAllList.Clear()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _configHome)
+        Directory.Delete(_tempFolder, True)
+    End Sub
+
+#Region "Helpers"
+
+    ''' <summary>
+    ''' A vocabulary game's data view. With answers, it holds just those items (all active, clue
+    ''' "A word"); without, the Antonyms list cut to the Limited edition's 25 items.
+    ''' </summary>
+    Private Shared Function NewDataView(ByVal ParamArray answers As String()) As UDataView
+        Dim view As New UDataView("Antonyms", "vocab", 25)
+        If answers.Length > 0 Then
+            Dim items As New GameDataCollection
+            For Each answer As String In answers
+                items.Add(New GameDataItem With {.Answer = answer, .Clue = "A word", .Active = True, .SelectedColumn = "Any"})
+            Next
+            view.GameData = items
+        End If
+        view.ShowData()
+        Return view
+    End Function
+
+    ''' <summary>Shows the view in a window, as the main window does.</summary>
+    Private Shared Function ShowInForm(ByVal view As UDataView) As Form
+        Dim host As New Form With {.Width = 900, .Height = 600}
+        host.Controls.Add(view)
+        host.Show()
+        Application.DoEvents()
+        Return host
+    End Function
+
+    ''' <summary>Makes the cell current and opens its editing box.</summary>
+    Private Shared Function EditCell(ByVal view As UDataView, ByVal row As Integer, ByVal column As Integer) As AYTTextBox
+        view.DataGridView1.Focus()
+        view.DataGridView1.CurrentCell = view.DataGridView1.Rows(row).Cells(column)
+        view.DataGridView1.BeginEdit(False)
+        Application.DoEvents()
+        view.CurrentCellAYTTextBox.Focus()
+        Application.DoEvents()
+        Return view.CurrentCellAYTTextBox
+    End Function
+
+    Private Shared Function Answers(ByVal view As UDataView) As String()
+        Return view.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow) _
+            .Select(Function(r) CStr(If(r.Cells(2).Value, ""))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Runs the command while a timer hands each window that opens, in turn, to the next step. A
+    ''' window with no step left is closed and counted as unexpected.
+    ''' </summary>
+    Private Shared Sub RunWithDialogs(ByVal command As Action, ByVal ParamArray steps As Action(Of Form)())
+        Dim pending As New Queue(Of Action(Of Form))(steps)
+        Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim unexpected As New List(Of String)
+        Dim failure As Exception = Nothing
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
+                    If dialog Is Nothing Then Exit Sub
+                    seen.Add(dialog)
+                    timer.Stop()
+                    Try
+                        If pending.Count = 0 OrElse failure IsNot Nothing Then
+                            unexpected.Add(dialog.GetType().Name & " " & dialog.Text)
+                            dialog.Close()
+                        Else
+                            pending.Dequeue()(dialog)
+                        End If
+                    Catch ex As Exception
+                        failure = ex
+                        dialog.Close()
+                    End Try
+                    timer.Start()
+                End Sub
+            timer.Start()
+            command()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("A dialog step failed", failure)
+        Assert.Empty(unexpected)
+        Assert.Empty(pending)
+    End Sub
+
+    Private Shared Function FindControl(Of T As Control)(ByVal parent As Control, ByVal predicate As Func(Of T, Boolean)) As T
+        For Each child As Control In parent.Controls
+            If TypeOf child Is T AndAlso predicate(DirectCast(child, T)) Then Return DirectCast(child, T)
+            Dim found As T = FindControl(child, predicate)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Sub ClickButton(ByVal dialog As Form, ByVal text As String)
+        FindControl(Of Button)(dialog, Function(b) b.Text.Replace("&", "") = text).PerformClick()
+    End Sub
+
+    ''' <summary>Chooses the file in Mono's open file dialog.</summary>
+    Private Shared Sub OpenFile(ByVal dialog As Form, ByVal filePath As String)
+        FindControl(Of ComboBox)(dialog, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = filePath
+        ClickButton(dialog, "Open")
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub RowsAreInsertedAboveAndBelowAndDeleted()
+        Using view As UDataView = NewDataView("cat", "dog", "hen")
+            Dim grid As DataGridView = view.DataGridView1
+            grid.ClearSelection()
+            grid.Rows(1).Selected = True
+            view.CommandInsertRowAbove.Execute()
+            Assert.Equal({"cat", "", "dog", "hen"}, Answers(view))
+
+            grid.ClearSelection()
+            grid.Rows(0).Selected = True
+            view.CommandInsertRowBelow.Execute()
+            Assert.Equal({"cat", "", "", "dog", "hen"}, Answers(view))
+
+            grid.ClearSelection()
+            grid.Rows(3).Selected = True
+            view.CommandDeleteRow.Execute()
+            Assert.Equal({"cat", "", "", "hen"}, Answers(view))
+            Assert.Equal({1, 2, 3, 4}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
+            Assert.Equal("Total Items:  4", view.ToolStripLabelTotalItems.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A full Limited grid has no placeholder row, and every command still counts its last row.
+    ''' </summary>
+    <Fact>
+    Public Sub ActivationCommandsChangeTheActiveCount()
+        Using view As UDataView = NewDataView()
+            Dim grid As DataGridView = view.DataGridView1
+            Assert.False(grid.AllowUserToAddRows)
+            Assert.Equal("Total Items:  25", view.ToolStripLabelTotalItems.Text)
+
+            view.CommandDeactivateAll.Execute()
+            Assert.Equal("Active Items:  0", view.ToolStripLabelActiveItems.Text)
+            view.CommandActivateAll.Execute()
+            Assert.Equal("Active Items:  25", view.ToolStripLabelActiveItems.Text)
+
+            RunWithDialogs(Sub() view.CommandItemActivation.Execute(),
+                Sub(dialog)
+                    Dim selection As FormDataSelection = DirectCast(dialog, FormDataSelection)
+                    selection.NumericUpDownSelect.Value = 10
+                    selection.RadioButtonOrdered.Checked = True
+                    selection.ButtonOk.PerformClick()
+                End Sub)
+            Assert.Equal("Active Items:  10", view.ToolStripLabelActiveItems.Text)
+            For row As Integer = 0 To 24
+                Assert.Equal(row < 10, CBool(grid.Rows(row).Cells(1).Value))
+            Next
+
+            ' At random, as many as the dialog allows: every row.
+            RunWithDialogs(Sub() view.CommandItemActivation.Execute(),
+                Sub(dialog)
+                    Dim selection As FormDataSelection = DirectCast(dialog, FormDataSelection)
+                    selection.NumericUpDownSelect.Value = selection.NumericUpDownSelect.Maximum
+                    selection.RadioButtonRandom.Checked = True
+                    selection.ButtonOk.PerformClick()
+                End Sub)
+            Assert.Equal("Active Items:  25", view.ToolStripLabelActiveItems.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Both imports add active rows with column "Any"; in the Limited edition they stop at 25
+    ''' items and leave a full grid's last row as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub DelimitedTextAndWordListImportAsRows()
+        Dim textFile As String = Path.Combine(_tempFolder, "words.txt")
+        File.WriteAllText(textFile, "big|large" & vbCrLf & vbCrLf & "hot" & vbCrLf)
+        Dim wordList As String = Path.Combine(_tempFolder, "fruit.vwl")
+        File.WriteAllText(wordList, "<?xml version=""1.0""?><WordList xmlns=""http://www.zallalor.com"">" &
+            "<Item><WORD>apple</WORD><CLUE>A red fruit</CLUE></Item><Item><WORD>pear</WORD></Item></WordList>")
+        Dim importText As Action(Of Form) =
+            Sub(dialog)
+                Dim delimiter As FormImportDelimiter = DirectCast(dialog, FormImportDelimiter)
+                delimiter.ComboBoxEx1.SelectedIndex = 0
+                delimiter.ComboBoxEx2.SelectedIndex = 0
+                delimiter.ButtonOk.PerformClick()
+            End Sub
+
+        Using view As UDataView = NewDataView("cat")
+            RunWithDialogs(Sub() view.CommandImportText.Execute(), importText, Sub(dialog) OpenFile(dialog, textFile))
+            RunWithDialogs(Sub() view.CommandImportVocabList.Execute(), Sub(dialog) OpenFile(dialog, wordList))
+
+            Dim rows As DataGridViewRow() = view.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToArray()
+            Assert.Equal({"cat", "big", "hot", "apple", "pear"}, Answers(view))
+            Assert.Equal({"A word", "large", Nothing, "A red fruit", ""}, rows.Select(Function(r) CStr(r.Cells(4).Value)).ToArray())
+            Assert.All(rows, Sub(r) Assert.True(CBool(r.Cells(1).Value) AndAlso CStr(r.Cells(5).Value) = "Any"))
+            Assert.Equal("Active Items:  5", view.ToolStripLabelActiveItems.Text)
+        End Using
+
+        Using view As UDataView = NewDataView()
+            Dim lastRow As DataGridViewRow = view.DataGridView1.Rows(24)
+            lastRow.Cells(5).Value = "3"
+            RunWithDialogs(Sub() view.CommandImportText.Execute(), importText, Sub(dialog) OpenFile(dialog, textFile))
+            Assert.Equal(25, view.DataGridView1.RowCount)
+            Assert.Equal("3", CStr(lastRow.Cells(5).Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PictureIsSetOnARowAndCleared()
+        Using view As UDataView = NewDataView("apple")
+            Dim grid As DataGridView = view.DataGridView1
+            Dim doubleClickPicture As Action =
+                Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                    .Invoke(grid, New Object() {New DataGridViewCellEventArgs(3, 0)})
+
+            RunWithDialogs(doubleClickPicture,
+                Sub(dialog)
+                    Dim editor As FormPictureEditor = DirectCast(dialog, FormPictureEditor)
+                    editor.ModifiedImage = New Bitmap(40, 60)
+                    editor.ButtonOk.PerformClick()
+                End Sub)
+            Assert.Equal(New Size(40, 60), CType(grid.Rows(0).Cells(3).Value, Image).Size)
+            Assert.True(grid.Rows(0).Height >= 60)
+
+            RunWithDialogs(doubleClickPicture,
+                Sub(dialog)
+                    Dim editor As FormPictureEditor = DirectCast(dialog, FormPictureEditor)
+                    Assert.Equal(New Size(40, 60), editor.OriginalImage.Size)
+                    editor.ButtonClear.PerformClick()
+                    editor.ButtonOk.PerformClick()
+                End Sub)
+            Assert.Equal(Global.ZallaLor.RalraBex.My.Resources.Resources.Image16.Size, CType(grid.Rows(0).Cells(3).Value, Image).Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SymbolIsPastedIntoAnAnswer()
+        Using view As UDataView = NewDataView("pi")
+            Using host As Form = ShowInForm(view)
+                Dim box As AYTTextBox = EditCell(view, 0, 2)
+                box.SelectionStart = 2
+                RunWithDialogs(Sub() view.CommandQuickSymbols.Execute(), Sub(dialog) ClickButton(dialog, "π"))
+                Assert.Equal("piπ", box.Text)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Started on the third row, the check runs to the end and then wraps round to the rows above
+    ''' the start, each misspelt cell offered once.
+    ''' </summary>
+    <Fact>
+    Public Sub SpellingFindsMisspeltAnswersAndChangeWritesTheSuggestion()
+        Using view As UDataView = NewDataView("Mexcio", "apple", "bananna", "pear")
+            Using host As Form = ShowInForm(view)
+                view.DataGridView1.CurrentCell = view.DataGridView1.Rows(2).Cells(0)
+                Dim changeTo As Func(Of String, Action(Of Form)) =
+                    Function(expected) Sub(dialog)
+                                           Assert.Equal(expected, DirectCast(dialog, FormSpellCheck).SuggestionsListSelectedItem)
+                                           ClickButton(dialog, "Change")
+                                       End Sub
+                RunWithDialogs(Sub() view.CommandSpelling.Execute(),
+                    changeTo("banana"), changeTo("Mexico"), Sub(message) message.Close())
+                Assert.Equal({"Mexico", "apple", "banana", "pear"}, Answers(view))
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The spelling dialog's buttons: Change All and Ignore All hold for later texts too, Add
+    ''' puts the word in the user dictionary file, Undo goes back one word, Cancel marks the
+    ''' result. A word with no suggestions shows none (not the last word's).
+    ''' </summary>
+    <Fact>
+    Public Sub SpellingDialogButtons()
+        Assert.True(SpellingUtilities.LoadSpellCheckDictionary())
+        Dim result As SpellCheckResult = Nothing
+        RunWithDialogs(Sub() result = SpellingUtilities.SpellCheckItem("cta teh cta zzqxv wibblez"),
+            Sub(dialog)
+                ClickButton(dialog, "Change All")
+                ClickButton(dialog, "Ignore")
+                Dim spellCheck As FormSpellCheck = DirectCast(dialog, FormSpellCheck)
+                Assert.Null(spellCheck.SuggestionsListSelectedItem)
+                ClickButton(dialog, "Undo")
+                Assert.Equal("the", spellCheck.SuggestionsListSelectedItem)
+                ClickButton(dialog, "Change")
+                ClickButton(dialog, "Add")
+                ClickButton(dialog, "Ignore All")
+            End Sub)
+        Assert.False(result.Canceled)
+        Assert.Equal("cat the cat zzqxv wibblez", result.CheckedText)
+        Assert.Contains("zzqxv", File.ReadAllLines(SpellingUtilities.GetUserDictionaryFilePath()))
+
+        Assert.Equal("cat zzqxv wibblez", SpellingUtilities.SpellCheckItem("cta zzqxv wibblez").CheckedText)
+
+        RunWithDialogs(Sub() result = SpellingUtilities.SpellCheckItem("teh"), Sub(dialog) ClickButton(dialog, "Cancel"))
+        Assert.True(result.Canceled)
+    End Sub
+
+    ''' <summary>
+    ''' The build puts the word lists in Dictionaries; the chosen one decides which words are bad.
+    ''' </summary>
+    <Fact>
+    Public Sub DictionaryFromSettingsDecidesBadWords()
+        Dim settings As ApplicationSettings = Global.ZallaLor.RalraBex.My.MyProject.Forms.FormWorkspace.AppSettings
+        Assert.Equal({"English (U.K.)", "English (U.S.)"}, SpellingUtilities.GetAvailableSpellCheckDictionaries().Cast(Of String)())
+        Try
+            settings.SpellingDictionaryName = "English (U.K.)"
+            Assert.True(SpellingUtilities.LoadSpellCheckDictionary())
+            Assert.False(SpellingUtilities.PreSpellCheck("The colour of the sea"))
+            settings.SpellingDictionaryName = "English (U.S.)"
+            Assert.True(SpellingUtilities.LoadSpellCheckDictionary())
+            Assert.True(SpellingUtilities.PreSpellCheck("The colour of the sea"))
+            Assert.False(SpellingUtilities.PreSpellCheck("THE COLOR OF PARIS, 1920's"))
+            Assert.False(SpellingUtilities.PreSpellCheck(" "))
+
+            settings.SpellingDictionaryName = "Klingon"
+            Assert.False(SpellingUtilities.LoadSpellCheckDictionary())
+        Finally
+            settings.SpellingDictionaryName = "English (U.S.)"
+            SpellingUtilities.LoadSpellCheckDictionary()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThesaurusReplacesTheWordWithASynonym()
+        Using view As UDataView = NewDataView("a big dog", "cat")
+            Using host As Form = ShowInForm(view)
+                Dim box As AYTTextBox = EditCell(view, 0, 2)
+                box.Select(3, 0)
+                RunWithDialogs(Sub() view.CommandThesaurus.Execute(),
+                    Sub(dialog)
+                        Dim synonyms As ListBox = FindControl(Of ListBox)(dialog, Function(l) True)
+                        synonyms.SelectedItem = "large"
+                        ClickButton(dialog, "Replace")
+                    End Sub)
+                Assert.Equal("a large dog", box.Text)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The editing box's menu lists synonyms and spelling suggestions for the word at the caret;
+    ''' each puts itself in place of the word.
+    ''' </summary>
+    <Fact>
+    Public Sub EditMenuOffersSynonymsAndSpellingSuggestions()
+        Using view As UDataView = NewDataView("a big dog")
+            Using host As Form = ShowInForm(view)
+                Dim box As AYTTextBox = EditCell(view, 0, 2)
+                box.SelectionStart = 3
+                Dim menu As ContextMenuStrip = view.ContextMenuStripTextItemSetup(view.ContextMenuStripText)
+                Dim synonyms As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Synonyms")
+                synonyms.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "large").PerformClick()
+                Assert.Equal("a large dog", box.Text)
+
+                box.Text = "a lrage dog"
+                box.Select(4, 0)
+                menu = view.ContextMenuStripTextItemSetup(view.ContextMenuStripText)
+                Dim autoCorrect As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Auto Correct")
+                Assert.Equal("large", autoCorrect.DropDownItems(0).Text)
+                autoCorrect.DropDownItems(0).PerformClick()
+                Assert.Equal("a large dog", box.Text)
+            End Using
+        End Using
+    End Sub
+
+End Class
