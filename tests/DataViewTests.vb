@@ -283,21 +283,25 @@ Public Class DataViewTests
 
     ''' <summary>
     ''' Started on the third row, the check runs to the end and then wraps round to the rows above
-    ''' the start, each misspelt cell offered once.
+    ''' the start, each misspelt cell offered once (an ignored one is not offered again).
     ''' </summary>
     <Fact>
     Public Sub SpellingFindsMisspeltAnswersAndChangeWritesTheSuggestion()
         Using view As UDataView = NewDataView("Mexcio", "apple", "bananna", "pear")
             Using host As Form = ShowInForm(view)
                 view.DataGridView1.CurrentCell = view.DataGridView1.Rows(2).Cells(0)
-                Dim changeTo As Func(Of String, Action(Of Form)) =
-                    Function(expected) Sub(dialog)
-                                           Assert.Equal(expected, DirectCast(dialog, FormSpellCheck).SuggestionsListSelectedItem)
-                                           ClickButton(dialog, "Change")
-                                       End Sub
+                Dim answer As Func(Of String, String, Action(Of Form)) =
+                    Function(suggestion, button) Sub(dialog)
+                                                     Assert.Equal(suggestion, DirectCast(dialog, FormSpellCheck).SuggestionsListSelectedItem)
+                                                     ClickButton(dialog, button)
+                                                 End Sub
                 RunWithDialogs(Sub() view.CommandSpelling.Execute(),
-                    changeTo("banana"), changeTo("Mexico"), Sub(message) message.Close())
-                Assert.Equal({"Mexico", "apple", "banana", "pear"}, Answers(view))
+                    answer("banana", "Ignore"), answer("Mexico", "Change"),
+                    Sub(message)
+                        Assert.IsNotType(Of FormSpellCheck)(message)
+                        message.Close()
+                    End Sub)
+                Assert.Equal({"Mexico", "apple", "bananna", "pear"}, Answers(view))
             End Using
         End Using
     End Sub
