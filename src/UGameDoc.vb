@@ -1,3 +1,5 @@
+Imports System.Xml
+Imports System.Xml.XPath
 Imports ZallaLor.RalraBex.EventArguments
 
 ''' <summary>
@@ -20,6 +22,7 @@ Public Class UGameDoc
     Private _gameType As String = String.Empty
     Private _filePath As String = String.Empty
     Private _viewIndex As Integer
+    Private _modified As Boolean
 
     Private WithEvents _toolStripViews As New ToolStrip
     Private _panelViews As New Panel
@@ -86,6 +89,18 @@ Public Class UGameDoc
         End Get
     End Property
 
+    ''' <summary>
+    ''' True once the items change after the game was made, opened or saved.
+    ''' </summary>
+    Public Property Modified() As Boolean
+        Get
+            Return _modified
+        End Get
+        Set(ByVal value As Boolean)
+            _modified = value
+        End Set
+    End Property
+
     Public ReadOnly Property DataView() As UDataView
         Get
             Return _dataView
@@ -115,6 +130,7 @@ Public Class UGameDoc
         Me.Dock = DockStyle.Fill
 
         _dataView = New UDataView(gameName, gameType, activeItems)
+        AddHandler _dataView.DataChangedEvent, AddressOf DataView_DataChanged
         _cardSheetView = New UCardSheetView(_dataView)
         _callSheetView = New UCallSheetView(_dataView)
 
@@ -149,6 +165,54 @@ Public Class UGameDoc
 
         RaiseEvent ViewChanged(Me, New ViewChangedEventArgs(viewIndex))
     End Sub
+
+    Private Sub DataView_DataChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Modified = True
+    End Sub
+
+    ''' <summary>
+    ''' Writes the game into the saved game's root element: the game's name and kind, the items,
+    ''' the generator's options when it has any, and the card and call sheet options.
+    ''' </summary>
+    Public Function WriteProperties(ByVal writer As XmlTextWriter) As XmlTextWriter
+        If writer IsNot Nothing Then
+            writer.WriteStartElement("Game", "http://www.zallalor.com")
+            writer.WriteElementString("GameName", GameName)
+            writer.WriteElementString("GameType", GameType)
+            writer.WriteEndElement()
+
+            writer = _dataView.WriteProperties(writer)
+            If _dataView.GameGenerator IsNot Nothing AndAlso _dataView.GameGenerator.HasOptions Then
+                writer.WriteStartElement("DataOptions", "http://www.zallalor.com")
+                writer = _dataView.GameGenerator.WriteProperties(writer)
+                writer.WriteEndElement()
+            End If
+            writer = _cardSheetView.WriteProperties(writer)
+            writer = _callSheetView.WriteProperties(writer)
+        End If
+        Return writer
+    End Function
+
+    ''' <summary>
+    ''' Reads what WriteProperties wrote; iterator's current element is the saved game's root.
+    ''' The saved items replace those the game was made with.
+    ''' </summary>
+    Public Function ReadProperties(ByVal iterator As XPathNodeIterator) As Boolean
+        If _dataView.GameGenerator IsNot Nothing AndAlso _dataView.GameGenerator.HasOptions Then
+            Dim optionsIterator As XPathNodeIterator = iterator.Current.SelectChildren("DataOptions", "http://www.zallalor.com")
+            If optionsIterator.MoveNext() Then
+                _dataView.GameGenerator.ReadProperties(optionsIterator)
+                _dataView.MyPropertyGrid.LoadProperties(_dataView.GameGenerator)
+            End If
+        End If
+
+        _dataView.GameData = New GameDataCollection
+        _dataView.ReadProperties(iterator)
+        _cardSheetView.ReadProperties(iterator)
+        _callSheetView.ReadProperties(iterator)
+        Modified = False
+        Return True
+    End Function
 
     Private Sub ToolStripViews_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles _toolStripViews.ItemClicked
         ShowView(_toolStripViews.Items.IndexOf(e.ClickedItem))

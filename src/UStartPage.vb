@@ -42,8 +42,9 @@ Public Class UStartPage
     End Sub
 
     Private Sub MetroTileItemHelp_Click(sender As Object, e As System.EventArgs) Handles MetroTileItemHelp.Click
-        ' StartupPath has no trailing separator, so HelpFile must begin with one.
-        Help.ShowHelp(Me, Application.StartupPath & FormWorkspace.HelpFile, HelpNavigator.TableOfContents)
+        ' StartupPath has no trailing separator, so HelpFile must begin with one. The help file is
+        ' a web page for the browser: Mono's Help.ShowHelp with a HelpNavigator opens nothing.
+        Utilities.OpenInBrowser(Me, New Uri((Application.StartupPath & FormWorkspace.HelpFile).Replace("\"c, IO.Path.DirectorySeparatorChar)))
     End Sub
 
     Private Sub MetroTileItemWebsite_Click(sender As Object, e As System.EventArgs) Handles MetroTileItemWebsite.Click
@@ -110,6 +111,7 @@ Public Class UStartPage
             Utilities.ShowWarningMessage("File could not be found.")
 
             RecentDocumentUtilities.RemoveFromRecentDocuments(recentDoc.ToolTipText)
+            FormWorkspace.RefreshStartPage()
         End If
     End Sub
 End Class

@@ -26,7 +26,17 @@ Module Utilities
     ''' </summary>
     Public Sub OpenInBrowser(ByVal owner As IWin32Window, ByVal address As Uri)
         Try
-            Process.Start(address.AbsoluteUri)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                ' Mono does not hand an address to a browser itself, so the desktop's opener is
+                ' started; it ends at once with an error code when it finds no browser.
+                Using opener As Process = Process.Start(New ProcessStartInfo("xdg-open", """" & address.AbsoluteUri & """") With {.UseShellExecute = False})
+                    If opener.WaitForExit(2000) AndAlso opener.ExitCode <> 0 Then
+                        Throw New InvalidOperationException("no program to open it was found (xdg-open ended with code " & opener.ExitCode & ").")
+                    End If
+                End Using
+            Else
+                Process.Start(address.AbsoluteUri)
+            End If
         Catch ex As Exception When TypeOf ex Is System.ComponentModel.Win32Exception _
             OrElse TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is InvalidOperationException
             MessageBox.Show(owner, "The web browser could not be started to open " & address.AbsoluteUri & ". Reason: " & ex.Message, _
