@@ -297,6 +297,11 @@ Public Class FormWorkspace
         gameDoc.DataView.Close()
         GameDocuments.Remove(gameDoc)
         If tabPage IsNot Nothing Then
+            ' The selection moves first to a tab that stays: Mono's TabControl does not move it
+            ' itself and fails on a selected index past the last tab.
+            If TabControlDocuments.TabPages.IndexOf(tabPage) <= TabControlDocuments.SelectedIndex Then
+                TabControlDocuments.SelectedIndex -= 1
+            End If
             TabControlDocuments.TabPages.Remove(tabPage)
             tabPage.Dispose()
         End If
@@ -342,6 +347,10 @@ Public Class FormWorkspace
         TabControlDocuments.TabPages.Add(tabPage)
         GameDocuments.Add(gameDoc)
         TabControlDocuments.SelectedTab = tabPage
+        ' Mono's grid rebuilds its new-item row when first shown, which the data view reports as
+        ' a change; the game is unchanged until the user edits it.
+        gameDoc.CreateControl()
+        gameDoc.Modified = False
         UpdateGameCommands()
     End Sub
 
