@@ -7,8 +7,8 @@ Imports ZallaLor.RalraBex.Enumerations
 
 ''' <summary>
 ''' Fractions and decimals bingo game. Each item pairs a proper fraction in lowest terms with its
-''' decimal, rounded to RoundAnswers places: the Task "Fraction to Decimal" has the fraction as
-''' the clue and the decimal as the answer, "Decimal to Fraction" the reverse. A fraction is
+''' decimal, rounded to RoundAnswers places: the Task "To Decimal" has the fraction as the
+''' clue and the decimal as the answer, "To Fraction" the reverse. A fraction is
 ''' written in the markup that Utilities.GetLabelsFromText draws, "&lt;f&gt;3/4&lt;/f&gt;"
 ''' (numerator, "/", denominator between &lt;f&gt; and &lt;/f&gt;).
 ''' </summary>
@@ -18,7 +18,7 @@ Public Class FractionsDecimalsGame
 #Region "Private Members"
 
     Private _numberOfQuestions As Integer = 50
-    Private _task As String = "Fraction to Decimal"
+    Private _task As String = "To Decimal"
     Private _denominatorHigh As Integer = 20
     Private _denominatorLow As Integer = 2
     ''' <summary>
@@ -40,7 +40,7 @@ Public Class FractionsDecimalsGame
         End Set
     End Property
 
-    <Browsable(True), PropertyValueDisplayedAs("Fraction to Decimal", "Decimal to Fraction")> _
+    <Browsable(True), PropertyValueDisplayedAs("To Decimal", "To Fraction")> _
     Public Property Task() As String
         Get
             Return _task
@@ -139,7 +139,7 @@ Public Class FractionsDecimalsGame
             Dim fractionText As String = "<f>" & fractions(i)(0).ToString(CultureInfo.CurrentCulture) & "/" & _
                 fractions(i)(1).ToString(CultureInfo.CurrentCulture) & "</f>"
             Dim decimalText As String = Me.GetDecimalText(fractions(i)(0), fractions(i)(1))
-            If Me.Task = "Decimal to Fraction" Then
+            If Me.Task = "To Fraction" Then
                 item.Clue = decimalText
                 item.Answer = fractionText
             Else

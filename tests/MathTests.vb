@@ -312,10 +312,10 @@ Public Class MathTests
     <Fact>
     Public Sub FractionsDecimalsGamePairsFractionsAndDecimals()
         Dim game As New FractionsDecimalsGame With {.DenominatorLow = 3, .DenominatorHigh = 16, .RoundAnswers = DecimalRoundingEnumeration.RoundTo3}
-        For Each task As String In New String() {"Fraction to Decimal", "Decimal to Fraction"}
+        For Each task As String In New String() {"To Decimal", "To Fraction"}
             game.Task = task
             For Each item As GameDataItem In Acquire(game, 50)
-                Dim fraction As String = If(task = "Fraction to Decimal", item.Clue, item.Answer)
+                Dim fraction As String = If(task = "To Decimal", item.Clue, item.Answer)
                 Dim match As Match = Regex.Match(fraction, "^<f>(\d+)/(\d+)</f>$")
                 Assert.True(match.Success, fraction)
                 Dim n As Integer = CInt(match.Groups(1).Value), d As Integer = CInt(match.Groups(2).Value)
@@ -324,7 +324,7 @@ Public Class MathTests
                 For k As Integer = 2 To n
                     Assert.False(n Mod k = 0 AndAlso d Mod k = 0, fraction)
                 Next
-                Dim decimalText As String = If(task = "Fraction to Decimal", item.Answer, item.Clue)
+                Dim decimalText As String = If(task = "To Decimal", item.Answer, item.Clue)
                 Assert.Equal(Decimal.Round(CDec(n) / d, 3, MidpointRounding.AwayFromZero), Parse(decimalText))
             Next
         Next
