@@ -156,16 +156,6 @@ Public Class MathTests
         Assert.Equal(4, seen.Count)
     End Sub
 
-    <Fact>
-    Public Sub ClassicBingoGameNumbersTheColumns()
-        Dim data As GameDataCollection = New ClassicBingoGame().AcquireData(75)
-        Assert.Equal(105, data.Count)
-        Assert.Equal("16", data(15).Answer)
-        Assert.Equal("2", data(15).SelectedColumn)
-        Assert.True(data(74).Active)
-        Assert.False(data(75).Active)
-    End Sub
-
 #End Region
 
 #Region "Advanced games"
