@@ -42,6 +42,7 @@ Public Class FormNewGame
             "Fractions and Decimals", "Roman Numerals", "Telling Time"})
         TreeViewGames.ExpandAll()
         TreeViewGames.SelectedNode = TreeViewGames.Nodes(0).Nodes(0)
+        TreeViewGames.Nodes(0).EnsureVisible()
     End Sub
 
     ''' <summary>
