@@ -309,8 +309,7 @@ Public Class UCallSheetView
         AddHandler document.BeginPrint, Sub(sender As Object, e As PrintEventArgs) pageIndex = 0
         AddHandler document.PrintPage, _
             Sub(sender As Object, e As PrintPageEventArgs)
-                ' The printer's origin is its printable area, so the hard margins are taken off.
-                _pages(pageIndex).Draw(e.Graphics, 1, CInt(e.PageSettings.HardMarginX), CInt(e.PageSettings.HardMarginY))
+                PrintUtilities.PrintPageImage(e, GetPaperSize(), Sub(g As Graphics) _pages(pageIndex).Draw(g, 1, 0, 0))
                 pageIndex += 1
                 e.HasMorePages = pageIndex < _pages.Count
             End Sub

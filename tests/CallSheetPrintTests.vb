@@ -9,6 +9,30 @@ Imports System.Xml.XPath
 ''' </summary>
 Public Class CallSheetPrintTests
 
+    ''' <summary>
+    ''' The settings of the program's main window, the default instance of FormWorkspace that the
+    ''' program's own code reaches.
+    ''' </summary>
+    Private Shared Function AppSettings() As ApplicationSettings
+        Dim myProject As Type = GetType(FormWorkspace).Assembly.GetType("ZallaLor.RalraBex.My.MyProject")
+        Dim forms As Object = myProject.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing, Nothing)
+        Dim workspace As FormWorkspace = CType(forms.GetType().GetProperty("FormWorkspace").GetValue(forms, Nothing), FormWorkspace)
+        Return workspace.AppSettings
+    End Function
+
+    ''' <summary>
+    ''' A data view of the game. The spelling dictionaries are not in the test host's folder, so
+    ''' the view is made with none chosen.
+    ''' </summary>
+    Private Shared Function NewDataView(ByVal gameName As String, ByVal gameType As String) As UDataView
+        Dim dictionaryName As String = AppSettings().SpellingDictionaryName
+        AppSettings().SpellingDictionaryName = String.Empty
+        Dim dataView As New UDataView(gameName, gameType, 25)
+        AppSettings().SpellingDictionaryName = dictionaryName
+        dataView.ShowData()
+        Return dataView
+    End Function
+
     Private Shared Function CellTexts(ByVal pages As CallPageCollection) As List(Of String)
         Dim texts As New List(Of String)
         For Each page As CallPage In pages
@@ -37,8 +61,7 @@ Public Class CallSheetPrintTests
     ''' </summary>
     <Fact>
     Public Sub MathGameCallSheetListsEveryActiveClueOnce()
-        Using dataView As New UDataView("Basic Addition", "math", 25), view As New UCallSheetView(dataView)
-            dataView.ShowData()
+        Using dataView As UDataView = NewDataView("Basic Addition", "math"), view As New UCallSheetView(dataView)
             view.RefreshView()
 
             Dim clues As New List(Of String)
@@ -138,7 +161,7 @@ Public Class CallSheetPrintTests
         Directory.CreateDirectory(tempFolder)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", tempFolder)
         Try
-            Using dataView As New UDataView("Antonyms", "vocab", 25)
+            Using dataView As UDataView = NewDataView("Antonyms", "vocab")
                 Dim view As New UCallSheetView(dataView)
                 view.CallSheetProperties.CallFont = New Font(FontFamily.GenericSerif, 20, FontStyle.Bold)
                 view.CallSheetProperties.ForeColor = Color.Red
@@ -161,7 +184,7 @@ Public Class CallSheetPrintTests
                     AssertOptions(openedView.CallSheetProperties)
                 End Using
 
-                FormWorkspace.AppSettings.CallSheetSaveOptions = True
+                AppSettings().CallSheetSaveOptions = True
                 view.Dispose()
                 Using newView As New UCallSheetView(dataView)
                     AssertOptions(newView.CallSheetProperties)
@@ -206,10 +229,8 @@ Public Class CallSheetPrintTests
     ''' </summary>
     <Fact>
     Public Sub PrintDocumentsPrintEveryPageWithTheBannerDecision()
-        Using mayNotPrint As New UDataView("Synonyms", "vocab", 25), mayPrint As New UDataView("Antonyms", "vocab", 25), _
+        Using mayNotPrint As UDataView = NewDataView("Synonyms", "vocab"), mayPrint As UDataView = NewDataView("Antonyms", "vocab"), _
             cardView As New UCardSheetView(mayNotPrint), freeCardView As New UCardSheetView(mayPrint), callView As New UCallSheetView(mayNotPrint)
-            mayNotPrint.ShowData()
-            mayPrint.ShowData()
             cardView.CardSheetProperties.CardSheetLayout.CardSheets = 2
             freeCardView.CardSheetProperties.CardSheetLayout.CardSheets = 1
 
@@ -225,7 +246,7 @@ Public Class CallSheetPrintTests
                 GlobalVariables.MyGlobalVariables.Limited = True
             End Try
 
-            callView.CallSheetProperties.CallFont = New Font(FontFamily.GenericSansSerif, 40)
+            callView.CallSheetProperties.CallFont = New Font(FontFamily.GenericSansSerif, 99)
             mayNotPrint.CallSheetMustRedraw = True
             Dim callPages() As PreviewPageInfo = PrintToPreview(callView.CreatePrintDocument())
             Assert.True(callView.Pages.Count > 1)
