@@ -204,6 +204,14 @@ Public Class CallSheetPrintTests
         Assert.True(properties.FooterProperties.Visible)
     End Sub
 
+    ''' <summary>
+    ''' Mono's page settings and print controllers need an installed printer, such as the PDF
+    ''' printer that the README adds.
+    ''' </summary>
+    Private Shared Sub RequirePrinter()
+        Assert.True(PrinterSettings.InstalledPrinters.Count > 0, "No printer is installed: add the PDF printer as the README says.")
+    End Sub
+
     Private Shared Function PrintToPreview(ByVal document As PrintDocument) As PreviewPageInfo()
         Dim controller As New PreviewPrintController
         document.PrintController = controller
@@ -229,6 +237,7 @@ Public Class CallSheetPrintTests
     ''' </summary>
     <Fact>
     Public Sub PrintDocumentsPrintEveryPageWithTheBannerDecision()
+        RequirePrinter()
         Using mayNotPrint As UDataView = NewDataView("Synonyms", "vocab"), mayPrint As UDataView = NewDataView("Antonyms", "vocab"), _
             cardView As New UCardSheetView(mayNotPrint), freeCardView As New UCardSheetView(mayPrint), callView As New UCallSheetView(mayNotPrint)
             cardView.CardSheetProperties.CardSheetLayout.CardSheets = 2
@@ -260,6 +269,7 @@ Public Class CallSheetPrintTests
     ''' </summary>
     <Fact>
     Public Sub PrintDialogCopiesThePrinterSettings()
+        RequirePrinter()
         Using cardDocument As New PrintDocument, callDocument As New PrintDocument, dialog As New FormPrintDialog
             cardDocument.DefaultPageSettings.Landscape = True
             dialog.PrepareDialog(cardDocument, callDocument)
