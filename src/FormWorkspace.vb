@@ -511,6 +511,24 @@ Public Class FormWorkspace
 #Region "Printing"
 
     ''' <summary>
+    ''' File > Print, placed above Exit; it prints the game of the selected tab.
+    ''' </summary>
+    Private WithEvents PrintToolStripMenuItem As New ToolStripMenuItem("&Print...") With {.ShortcutKeys = Keys.Control Or Keys.P}
+
+    Private Sub FormWorkspace_LoadPrintCommand(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        FileToolStripMenuItem.DropDownItems.Insert(FileToolStripMenuItem.DropDownItems.IndexOf(ToolStripSeparatorExit), PrintToolStripMenuItem)
+        PrintToolStripMenuItem.Enabled = ActiveGameDocument IsNot Nothing
+    End Sub
+
+    Private Sub TabControlDocuments_SelectedIndexChangedPrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControlDocuments.SelectedIndexChanged
+        PrintToolStripMenuItem.Enabled = ActiveGameDocument IsNot Nothing
+    End Sub
+
+    Private Sub PrintToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
+        If ActiveGameDocument IsNot Nothing Then PrintGame(ActiveGameDocument)
+    End Sub
+
+    ''' <summary>
     ''' Opens the print dialog for the game, then prints its card sheets and its call sheet pages,
     ''' each as many times as the dialog says, on the printers chosen there.
     ''' </summary>
