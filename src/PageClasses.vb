@@ -234,45 +234,9 @@ Public MustInherit Class PageTextBand
     End Property
 
     Private _text As String = String.Empty
-    Public Property Text() As String
-        Get
-            Return _text
-        End Get
-        Set(ByVal Value As String)
-            _text = Value
-        End Set
-    End Property
-
     Private _pageNumber As String = String.Empty
-    Public Property PageNumber() As String
-        Get
-            Return _pageNumber
-        End Get
-        Set(ByVal Value As String)
-            _pageNumber = Value
-        End Set
-    End Property
-
     Private _myFont As Font
-    Public Property MyFont() As Font
-        Get
-            Return _myFont
-        End Get
-        Set(ByVal Value As Font)
-            _myFont = Value
-        End Set
-    End Property
-
     Private _foreColor As Color = Color.Black
-    Public Property ForeColor() As Color
-        Get
-            Return _foreColor
-        End Get
-        Set(ByVal Value As Color)
-            _foreColor = Value
-        End Set
-    End Property
-
     Private Const BandGap As Integer = 10
     Private _lineTop As Integer
 
@@ -282,17 +246,17 @@ Public MustInherit Class PageTextBand
         Me.Left = left
         Me.Top = top
         Me.Width = width
-        If properties Is Nothing OrElse Not properties.Visible Then
+        If Not properties.Visible Then
             Exit Sub
         End If
-        Me.Text = properties.Text
-        Me.MyFont = properties.TextFont
-        Me.ForeColor = properties.TextColor
+        _text = properties.Text
+        _myFont = properties.TextFont
+        _foreColor = properties.TextColor
         If properties.ShowPageNumber Then
-            Me.PageNumber = "Page " & CStr(pageNumber)
+            _pageNumber = "Page " & CStr(pageNumber)
         End If
         Dim intLineHeight As Integer = _
-        StringUtilities.GetSingleLineStringHeight("Header", Me.MyFont)
+        StringUtilities.GetSingleLineStringHeight("Header", _myFont)
         Me.Height = intLineHeight + BandGap
         ' A footer is given the bottom of the inner area, so it takes the band above it and its
         ' line sits at the bottom of the band.
@@ -313,14 +277,14 @@ Public MustInherit Class PageTextBand
         Dim rect As New RectangleF(Me.Left * zoom - leftOffset, _
         _lineTop * zoom - topOffset, Me.Width * zoom, (Me.Height - BandGap) * zoom)
         ' The shared format may have been centred by an earlier card, so a clone is aligned here.
-        Using fnt As New Font(Me.MyFont.Name, Me.MyFont.Size * zoom, Me.MyFont.Style), _
-            brush As New SolidBrush(Me.ForeColor), _
+        Using fnt As New Font(_myFont.Name, _myFont.Size * zoom, _myFont.Style), _
+            brush As New SolidBrush(_foreColor), _
             sf As StringFormat = CType(objStringFormat.Clone, StringFormat)
             sf.LineAlignment = StringAlignment.Near
             sf.Alignment = StringAlignment.Center
-            objGraphics.DrawString(Me.Text, fnt, brush, rect, sf)
+            objGraphics.DrawString(_text, fnt, brush, rect, sf)
             sf.Alignment = StringAlignment.Far
-            objGraphics.DrawString(Me.PageNumber, fnt, brush, rect, sf)
+            objGraphics.DrawString(_pageNumber, fnt, brush, rect, sf)
         End Using
     End Sub
 

@@ -18,45 +18,6 @@ Public Class XLabel
     Private _lineHeight As Integer
 
     ''' <summary>
-    ''' The text of a plain piece.
-    ''' </summary>
-    Public ReadOnly Property Text() As String
-        Get
-            Return _text
-        End Get
-    End Property
-
-    Public ReadOnly Property Numerator() As String
-        Get
-            Return _numerator
-        End Get
-    End Property
-
-    Public ReadOnly Property Denominator() As String
-        Get
-            Return _denominator
-        End Get
-    End Property
-
-    Public ReadOnly Property IsFraction() As Boolean
-        Get
-            Return _isFraction
-        End Get
-    End Property
-
-    Public ReadOnly Property Left() As Integer
-        Get
-            Return _left
-        End Get
-    End Property
-
-    Public ReadOnly Property Top() As Integer
-        Get
-            Return _top
-        End Get
-    End Property
-
-    ''' <summary>
     ''' The width of the text, or of the wider of numerator and denominator.
     ''' </summary>
     Public ReadOnly Property Width() As Integer
