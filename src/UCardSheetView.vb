@@ -196,9 +196,10 @@ Public Class UCardSheetView
 
     ''' <summary>
     ''' Puts items at random into the cells of one card, none twice. An item whose
-    ''' SelectedColumn is a number n goes only into card column n; "Any" goes into any column.
-    ''' Cells left over when no item fits stay empty. The column header box, when shown, takes
-    ''' the first row, and the free cell, when shown, the middle cell of the item rows.
+    ''' SelectedColumn is a number n goes only into card column n, and takes its place there
+    ''' before the "Any" items, which then fill the cells that are left; cells stay empty only
+    ''' when no item is left that may go there. The column header box, when shown, takes the
+    ''' first row, and the free cell, when shown, the middle cell of the item rows.
     ''' </summary>
     Private Shared Sub FillCard(ByVal table As CardTable, ByVal items As GameDataCollection, _
     ByVal properties As CardSheetProperties, ByVal random As Random)
@@ -206,10 +207,12 @@ Public Class UCardSheetView
         Dim headerText As String = properties.ColumnHeaders.Text
         If headerText Is Nothing Then headerText = String.Empty
         Dim freeColumn As Integer = table.Columns.Count \ 2
-        Dim used As New List(Of GameDataItem)
+        ' The cells of each column that take an item, top to bottom.
+        Dim openCells As New List(Of List(Of CardTableCell))
 
         For Each column As CardTableColumn In table.Columns
             Dim freeRow As Integer = headerRows + (column.Cells.Count - headerRows) \ 2
+            Dim columnCells As New List(Of CardTableCell)
             For Each cell As CardTableCell In column.Cells
                 cell.VisibleElement = properties.CardItems.VisibleElements
                 If cell.RowIndex < headerRows Then
@@ -223,35 +226,48 @@ Public Class UCardSheetView
                     cell.FreeCell = True
                     cell.FreeCellText = properties.FreeCell.Text
                 Else
-                    Dim candidates As New List(Of GameDataItem)
-                    For Each item As GameDataItem In items
-                        If Not used.Contains(item) AndAlso FitsColumn(item, column.Index) Then
-                            candidates.Add(item)
-                        End If
-                    Next
-                    If candidates.Count > 0 Then
-                        Dim item As GameDataItem = candidates(random.Next(candidates.Count))
-                        used.Add(item)
-                        cell.Answer = item.Answer
-                        cell.Clue = item.Clue
-                        cell.Tag = item.Tag
-                        cell.AddPicture(item.Picture)
-                    End If
+                    columnCells.Add(cell)
+                End If
+            Next
+            openCells.Add(columnCells)
+        Next
+
+        ' The items in random order, each used once.
+        Dim shuffled As New List(Of GameDataItem)(items)
+        For index As Integer = shuffled.Count - 1 To 1 Step -1
+            Dim other As Integer = random.Next(index + 1)
+            Dim item As GameDataItem = shuffled(index)
+            shuffled(index) = shuffled(other)
+            shuffled(other) = item
+        Next
+        Dim anyItems As New List(Of GameDataItem)
+        For Each item As GameDataItem In shuffled
+            Dim selectedColumn As Integer
+            If Not Integer.TryParse(item.SelectedColumn, selectedColumn) Then
+                anyItems.Add(item)
+            ElseIf selectedColumn >= 1 AndAlso selectedColumn <= openCells.Count _
+            AndAlso openCells(selectedColumn - 1).Count > 0 Then
+                PutItem(openCells(selectedColumn - 1)(0), item)
+                openCells(selectedColumn - 1).RemoveAt(0)
+            End If
+        Next
+        Dim nextAny As Integer
+        For Each columnCells As List(Of CardTableCell) In openCells
+            For Each cell As CardTableCell In columnCells
+                If nextAny < anyItems.Count Then
+                    PutItem(cell, anyItems(nextAny))
+                    nextAny += 1
                 End If
             Next
         Next
     End Sub
 
-    ''' <summary>
-    ''' True when the item may go into the card column of columnIndex (0 for the first).
-    ''' </summary>
-    Private Shared Function FitsColumn(ByVal item As GameDataItem, ByVal columnIndex As Integer) As Boolean
-        Dim selectedColumn As Integer
-        If Integer.TryParse(item.SelectedColumn, selectedColumn) Then
-            Return selectedColumn = columnIndex + 1
-        End If
-        Return True
-    End Function
+    Private Shared Sub PutItem(ByVal cell As CardTableCell, ByVal item As GameDataItem)
+        cell.Answer = item.Answer
+        cell.Clue = item.Clue
+        cell.Tag = item.Tag
+        cell.AddPicture(item.Picture)
+    End Sub
 
     Private Sub PictureBoxPages_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles _pictureBoxPages.Paint
         Dim zoom As Single = GetZoom()

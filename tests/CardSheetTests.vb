@@ -75,26 +75,26 @@ Public Class CardSheetTests
     End Sub
 
     <Fact>
-    Public Sub TooFewItemsForAColumnLeaveItsCellsEmpty()
+    Public Sub ItemsOfAColumnKeepTheirPlaceAndAnyItemsFillTheRest()
         Dim properties As New CardSheetProperties
-        properties.CardSheetLayout.CardSheets = 1
-        properties.FreeCell.Visible = False
-        properties.ColumnHeaders.Visible = False
+        properties.CardSheetLayout.CardSheets = 2
+        ' One item for the third column and 23 for any column fill the 24 cells of each card.
         Dim items As New GameDataCollection
-        For number As Integer = 1 To 7
+        For number As Integer = 1 To 24
             Dim item As New GameDataItem
             item.Answer = CStr(number)
-            ' Two items for the second column, five for any column.
-            item.SelectedColumn = If(number <= 2, "2", "Any")
+            item.SelectedColumn = If(number = 1, "3", "Any")
             items.Add(item)
         Next
         Dim pages As CardPageCollection = UCardSheetView.BuildCardPages(properties, items, True, New Random(3))
 
-        For Each table As CardTable In pages(0).CardTables
-            Dim filled As List(Of CardTableCell) = ItemCells(table).Where(Function(c) c.Answer <> String.Empty).ToList
-            Assert.Equal(7, filled.Count)
-            Assert.Equal(7, filled.Select(Function(c) c.Answer).Distinct.Count)
-            Assert.All(filled.Where(Function(c) c.Answer = "1" OrElse c.Answer = "2"), Sub(c) Assert.Equal(1, c.ColumnIndex))
+        For Each page As CardPage In pages
+            For Each table As CardTable In page.CardTables
+                Dim filled As List(Of CardTableCell) = ItemCells(table).Where(Function(c) c.RowIndex > 0 AndAlso Not c.FreeCell).ToList
+                Assert.Equal(24, filled.Select(Function(c) c.Answer).Distinct.Count)
+                Assert.DoesNotContain(String.Empty, filled.Select(Function(c) c.Answer))
+                Assert.Equal(2, filled.First(Function(c) c.Answer = "1").ColumnIndex)
+            Next
         Next
     End Sub
 
