@@ -214,7 +214,6 @@ Public Class FormWorkspace
 
         AddGameDocument(gameDoc)
         RecentDocumentUtilities.AddToRecentDocuments(filePath)
-        RefreshStartPage()
     End Sub
 
     ''' <summary>
@@ -271,7 +270,6 @@ Public Class FormWorkspace
         gameDoc.Modified = False
         If TypeOf gameDoc.Parent Is TabPage Then gameDoc.Parent.Text = GetGameTitle(gameDoc)
         RecentDocumentUtilities.AddToRecentDocuments(filePath)
-        RefreshStartPage()
         Return True
     End Function
 
@@ -453,6 +451,8 @@ Public Class FormWorkspace
     End Sub
 
     Private Sub TabControlDocuments_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControlDocuments.SelectedIndexChanged
+        ' The start page is made afresh whenever it is shown, so it lists the latest recent games.
+        If TabControlDocuments.SelectedTab Is TabPageStart Then RefreshStartPage()
         UpdateGameCommands()
     End Sub
 

@@ -157,7 +157,13 @@ Public Class UGameDoc
         Next
 
         ' Leaving the data view commits its edits, so the sheets are made from what is shown.
-        If viewIndex <> 0 Then _dataView.UpdateGameData()
+        ' Mono's grid reports the edited cell as changed on every commit, so only a cell the user
+        ' changed marks the game as changed.
+        If viewIndex <> 0 Then
+            Dim modified As Boolean = Me.Modified OrElse _dataView.DataGridView1.IsCurrentCellDirty
+            _dataView.UpdateGameData()
+            Me.Modified = modified
+        End If
         _panelViews.Controls.Clear()
         _panelViews.Controls.Add(views(viewIndex))
         If viewIndex = 1 Then _cardSheetView.RefreshView()
