@@ -564,4 +564,69 @@ Public Class FormWorkspace
 
 #End Region
 
+#Region "Item Commands"
+
+    ''' <summary>
+    ''' The Items menu, before Tools: the data view's commands on the items of the selected game.
+    ''' Each entry runs its command and, when the menu opens, is enabled as the command is (and
+    ''' only while the game shows its data view).
+    ''' </summary>
+    Private WithEvents ItemsToolStripMenuItem As New ToolStripMenuItem("&Items")
+    Private _itemCommands As New Dictionary(Of ToolStripItem, Func(Of UDataView, DevComponents.DotNetBar.Command))
+
+    Private Sub FormWorkspace_LoadItemCommands(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        AddItemCommand("Cu&t", Function(view) view.CommandCut)
+        AddItemCommand("&Copy", Function(view) view.CommandCopy)
+        AddItemCommand("&Paste", Function(view) view.CommandPaste)
+        AddItemCommand(Nothing, Nothing)
+        AddItemCommand("Insert Row &Above", Function(view) view.CommandInsertRowAbove)
+        AddItemCommand("Insert Row &Below", Function(view) view.CommandInsertRowBelow)
+        AddItemCommand("&Delete Row", Function(view) view.CommandDeleteRow)
+        AddItemCommand(Nothing, Nothing)
+        AddItemCommand("Item Acti&vation...", Function(view) view.CommandItemActivation)
+        AddItemCommand("Activate A&ll", Function(view) view.CommandActivateAll)
+        AddItemCommand("Deactivate All", Function(view) view.CommandDeactivateAll)
+        AddItemCommand(Nothing, Nothing)
+        AddItemCommand("Import &Text...", Function(view) view.CommandImportText)
+        AddItemCommand("Import &Word List...", Function(view) view.CommandImportVocabList)
+        AddItemCommand(Nothing, Nothing)
+        AddItemCommand("S&ymbols...", Function(view) view.CommandQuickSymbols)
+        AddItemCommand("Character &Map", Function(view) view.CommandCharacterMap)
+        AddItemCommand(Nothing, Nothing)
+        AddItemCommand("&Spelling...", Function(view) view.CommandSpelling)
+        AddItemCommand("T&hesaurus...", Function(view) view.CommandThesaurus)
+        MenuStripMain.Items.Insert(MenuStripMain.Items.IndexOf(ToolsToolStripMenuItem), ItemsToolStripMenuItem)
+    End Sub
+
+    ''' <summary>
+    ''' Adds an entry that runs the command, or a separator when text is Nothing.
+    ''' </summary>
+    Private Sub AddItemCommand(ByVal text As String, ByVal command As Func(Of UDataView, DevComponents.DotNetBar.Command))
+        If text Is Nothing Then
+            ItemsToolStripMenuItem.DropDownItems.Add(New ToolStripSeparator)
+            Exit Sub
+        End If
+        Dim item As New ToolStripMenuItem(text)
+        AddHandler item.Click, Sub() If ActiveDataView() IsNot Nothing Then command(ActiveDataView()).Execute()
+        _itemCommands.Add(item, command)
+        ItemsToolStripMenuItem.DropDownItems.Add(item)
+    End Sub
+
+    ''' <summary>
+    ''' The data view of the selected game while it is shown, else Nothing.
+    ''' </summary>
+    Private Function ActiveDataView() As UDataView
+        If ActiveGameDocument Is Nothing OrElse ActiveGameDocument.ViewIndex <> 0 Then Return Nothing
+        Return ActiveGameDocument.DataView
+    End Function
+
+    Private Sub ItemsToolStripMenuItem_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemsToolStripMenuItem.DropDownOpening
+        Dim view As UDataView = ActiveDataView()
+        For Each pair As KeyValuePair(Of ToolStripItem, Func(Of UDataView, DevComponents.DotNetBar.Command)) In _itemCommands
+            pair.Key.Enabled = view IsNot Nothing AndAlso pair.Value(view).Enabled
+        Next
+    End Sub
+
+#End Region
+
 End Class
