@@ -3,6 +3,10 @@ Imports System.Linq
 Imports System.Reflection
 Imports Keyoti.RapidSpell
 
+' The tests set the application data folder for the whole process, share the main window's
+' default instance and wait on modal dialogs, so no two of them may run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The data view's item commands, imports, pictures, symbols, spelling and thesaurus, run as the
 ''' main window runs them (the command's Execute). The dialogs they open are answered by the steps
