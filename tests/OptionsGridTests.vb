@@ -22,6 +22,21 @@ Public Class OptionsGridTests
     End Sub
 
     ''' <summary>
+    ''' A Basic Addition data view as the program makes it. The spelling dictionaries are not in the
+    ''' test host's folder, so the view is made with none chosen.
+    ''' </summary>
+    Private Shared Function NewDataView() As UDataView
+        Dim myProject As Type = GetType(FormWorkspace).Assembly.GetType("ZallaLor.RalraBex.My.MyProject")
+        Dim forms As Object = myProject.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing, Nothing)
+        Dim settings As ApplicationSettings = CType(forms.GetType().GetProperty("FormWorkspace").GetValue(forms, Nothing), FormWorkspace).AppSettings
+        Dim dictionaryName As String = settings.SpellingDictionaryName
+        settings.SpellingDictionaryName = String.Empty
+        Dim view As New UDataView("Basic Addition", "math", 25)
+        settings.SpellingDictionaryName = dictionaryName
+        Return view
+    End Function
+
+    ''' <summary>
     ''' The first editor control of type T in the grid row whose label is label.
     ''' </summary>
     Private Shared Function FindEditor(Of T As Control)(ByVal parent As Control, ByVal label As String) As T
@@ -60,7 +75,7 @@ Public Class OptionsGridTests
     ''' </summary>
     <Fact>
     Public Sub NumberOfItemsRegeneratesOrIsRefused()
-        Using view As New UDataView("Basic Addition", "math", 25)
+        Using view As UDataView = NewDataView()
             Dim game As AdditionGame = DirectCast(view.GameGenerator, AdditionGame)
             Dim upDown As NumericUpDown = FindEditor(Of NumericUpDown)(view.MyPropertyGrid, "Number of Items")
             Assert.Equal(50D, upDown.Value)
@@ -106,13 +121,13 @@ Public Class OptionsGridTests
     ''' </summary>
     <Fact>
     Public Sub OptionsAndExpansionComeBack()
-        Using view As New UDataView("Basic Addition", "math", 25)
+        Using view As UDataView = NewDataView()
             FindEditor(Of NumericUpDown)(view.MyPropertyGrid, "Number of Items").Value = 30
             view.MyPropertyGrid.ExpandAllProperties(False)
             view.Close()
         End Using
 
-        Using view As New UDataView("Basic Addition", "math", 25)
+        Using view As UDataView = NewDataView()
             Dim grid As MyPropertyGridCollection = view.MyPropertyGrid
             Assert.Equal(30D, FindEditor(Of NumericUpDown)(grid, "Number of Items").Value)
             Assert.Equal(4, grid.Categories.Length)
