@@ -497,10 +497,6 @@ Namespace DevComponents.DotNetBar
         Private _enabled As Boolean = True
 
         Public Event Executed As EventHandler
-        ''' <summary>
-        ''' Raised when Enabled changes, so that the buttons bound to the command can follow it.
-        ''' </summary>
-        Public Event EnabledChanged As EventHandler
 
         Public Sub New()
             MyBase.New()
@@ -518,9 +514,7 @@ Namespace DevComponents.DotNetBar
                 Return _enabled
             End Get
             Set(ByVal value As Boolean)
-                If _enabled = value Then Return
                 _enabled = value
-                RaiseEvent EnabledChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
