@@ -96,7 +96,8 @@ Public MustInherit Class USheetView
     ''' <summary>
     ''' elementName names the options in the saved game and in the options file, which is
     ''' elementName in lower case followed by "options.xml"; sheetName begins the warning when that
-    ''' file cannot be written, and documentName names the print job.
+    ''' file cannot be written, and documentName names the print job. Of the view's members, only
+    ''' the settings are used here: its options and pages are made after this.
     ''' </summary>
     Protected Sub New(ByVal dataView As UDataView, ByVal elementName As String, _
     ByVal sheetName As String, ByVal documentName As String)
