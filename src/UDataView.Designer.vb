@@ -174,7 +174,7 @@ Partial Class UDataView
         Me.ToolStripOptions.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButtonCollapseAll, Me.ToolStripButtonExpandAll, Me.ToolStripSeparator1, Me.ToolStripButtonGenerate, Me.ToolStripSeparator7})
         Me.ToolStripOptions.Location = New System.Drawing.Point(1, 1)
         Me.ToolStripOptions.Name = "ToolStripOptions"
-        Me.ToolStripOptions.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
+        Me.ToolStripOptions.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
         Me.ToolStripOptions.Size = New System.Drawing.Size(239, 26)
         Me.ToolStripOptions.TabIndex = 0
         Me.ToolStripOptions.Text = "ToolStrip1"
@@ -295,7 +295,7 @@ Partial Class UDataView
         Me.ToolStripCardView.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabelTotalItems, Me.ToolStripSeparator2, Me.ToolStripLabelActiveItems, Me.ToolStripSeparator3, Me.ToolStripLabelRequiredItems, Me.ToolStripSeparator4})
         Me.ToolStripCardView.Location = New System.Drawing.Point(0, 0)
         Me.ToolStripCardView.Name = "ToolStripCardView"
-        Me.ToolStripCardView.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
+        Me.ToolStripCardView.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
         Me.ToolStripCardView.Size = New System.Drawing.Size(649, 24)
         Me.ToolStripCardView.TabIndex = 0
         Me.ToolStripCardView.Text = "ToolStrip1"

@@ -27,6 +27,20 @@ Namespace DevComponents.DotNetBar.Controls
 
     Public Class DataGridViewX
         Inherits DataGridView
+
+        ''' <summary>
+        ''' An image cell without a value shows its column's Image, as the grid does on Windows
+        ''' (Mono would show its error image).
+        ''' </summary>
+        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If e.ColumnIndex < 0 OrElse e.Value IsNot Nothing Then Return
+            Dim imageColumn As DataGridViewImageColumn = TryCast(Me.Columns(e.ColumnIndex), DataGridViewImageColumn)
+            If imageColumn IsNot Nothing AndAlso imageColumn.Image IsNot Nothing Then
+                e.Value = imageColumn.Image
+                e.FormattingApplied = True
+            End If
+        End Sub
     End Class
 
     ''' <summary>
