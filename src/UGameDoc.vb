@@ -151,19 +151,28 @@ Public Class UGameDoc
     Public Sub ShowView(ByVal viewIndex As Integer)
         Dim views() As Control = {_dataView, _cardSheetView, _callSheetView}
 
-        _viewIndex = viewIndex
         For index As Integer = 0 To views.Length - 1
             CType(_toolStripViews.Items(index), ToolStripButton).Checked = (index = viewIndex)
         Next
 
         ' Leaving the data view commits its edits, so the sheets are made from what is shown.
         ' Mono's grid reports the edited cell as changed on every commit, so only a cell the user
-        ' changed marks the game as changed.
-        If viewIndex <> 0 Then
-            Dim modified As Boolean = Me.Modified OrElse _dataView.DataGridView1.IsCurrentCellDirty
+        ' changed marks the game as changed and the sheets as to be made again.
+        If viewIndex <> 0 AndAlso _viewIndex = 0 Then
+            Dim grid As DataGridView = _dataView.DataGridView1
+            Dim edited As Boolean = grid.IsCurrentCellDirty OrElse _
+                (grid.EditingControl IsNot Nothing AndAlso grid.EditingControl.Text <> CStr(grid.CurrentCell.Value))
+            Dim modified As Boolean = Me.Modified
+            Dim cardSheetMustRedraw As Boolean = _dataView.CardSheetMustRedraw
+            Dim callSheetMustRedraw As Boolean = _dataView.CallSheetMustRedraw
             _dataView.UpdateGameData()
-            Me.Modified = modified
+            If Not edited Then
+                Me.Modified = modified
+                _dataView.CardSheetMustRedraw = cardSheetMustRedraw
+                _dataView.CallSheetMustRedraw = callSheetMustRedraw
+            End If
         End If
+        _viewIndex = viewIndex
         _panelViews.Controls.Clear()
         _panelViews.Controls.Add(views(viewIndex))
         If viewIndex = 1 Then _cardSheetView.RefreshView()
