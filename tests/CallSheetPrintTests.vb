@@ -8,27 +8,11 @@ Imports System.Xml.XPath
 ''' sheet views and the print dialog's copy of the printer settings.
 ''' </summary>
 Public Class CallSheetPrintTests
+    Inherits TestEnvironment
 
-    ''' <summary>
-    ''' The settings of the program's main window, the default instance of FormWorkspace that the
-    ''' program's own code reaches.
-    ''' </summary>
-    Private Shared Function AppSettings() As ApplicationSettings
-        Dim myProject As Type = GetType(FormWorkspace).Assembly.GetType("ZallaLor.RalraBex.My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing, Nothing)
-        Dim workspace As FormWorkspace = CType(forms.GetType().GetProperty("FormWorkspace").GetValue(forms, Nothing), FormWorkspace)
-        Return workspace.AppSettings
-    End Function
-
-    ''' <summary>
-    ''' A data view of the game. The spelling dictionaries are not in the test host's folder, so
-    ''' the view is made with none chosen.
-    ''' </summary>
+    ''' <summary>A data view of the game, as the program makes it.</summary>
     Private Shared Function NewDataView(ByVal gameName As String, ByVal gameType As String) As UDataView
-        Dim dictionaryName As String = AppSettings().SpellingDictionaryName
-        AppSettings().SpellingDictionaryName = String.Empty
         Dim dataView As New UDataView(gameName, gameType, 25)
-        AppSettings().SpellingDictionaryName = dictionaryName
         dataView.ShowData()
         Return dataView
     End Function
@@ -156,44 +140,35 @@ Public Class CallSheetPrintTests
     ''' </summary>
     <Fact>
     Public Sub OptionsRoundTripThroughGameAndOptionsFile()
-        Dim configHome As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-        Dim tempFolder As String = Path.Combine(Path.GetTempPath(), "callprint" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(tempFolder)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", tempFolder)
-        Try
-            Using dataView As UDataView = NewDataView("Antonyms", "vocab")
-                Dim view As New UCallSheetView(dataView)
-                view.CallSheetProperties.CallFont = New Font(FontFamily.GenericSerif, 20, FontStyle.Bold)
-                view.CallSheetProperties.ForeColor = Color.Red
-                view.CallSheetProperties.LineColor = Color.Blue
-                view.CallSheetProperties.FooterProperties.Visible = True
+        Using dataView As UDataView = NewDataView("Antonyms", "vocab")
+            Dim view As New UCallSheetView(dataView)
+            view.CallSheetProperties.CallFont = New Font(FontFamily.GenericSerif, 20, FontStyle.Bold)
+            view.CallSheetProperties.ForeColor = Color.Red
+            view.CallSheetProperties.LineColor = Color.Blue
+            view.CallSheetProperties.FooterProperties.Visible = True
 
-                Dim text As New StringWriter
-                Dim writer As New XmlTextWriter(text)
-                writer.WriteStartElement("Game")
-                view.WriteProperties(writer)
-                writer.WriteEndElement()
-                writer.Flush()
+            Dim text As New StringWriter
+            Dim writer As New XmlTextWriter(text)
+            writer.WriteStartElement("Game")
+            view.WriteProperties(writer)
+            writer.WriteEndElement()
+            writer.Flush()
 
-                Dim xmlDoc As New XmlDocument
-                xmlDoc.LoadXml(text.ToString())
-                Dim iterator As XPathNodeIterator = xmlDoc.CreateNavigator().SelectChildren(XPathNodeType.Element)
-                iterator.MoveNext()
-                Using openedView As New UCallSheetView(dataView)
-                    openedView.ReadProperties(iterator)
-                    AssertOptions(openedView.CallSheetProperties)
-                End Using
-
-                AppSettings().CallSheetSaveOptions = True
-                view.Dispose()
-                Using newView As New UCallSheetView(dataView)
-                    AssertOptions(newView.CallSheetProperties)
-                End Using
+            Dim xmlDoc As New XmlDocument
+            xmlDoc.LoadXml(text.ToString())
+            Dim iterator As XPathNodeIterator = xmlDoc.CreateNavigator().SelectChildren(XPathNodeType.Element)
+            iterator.MoveNext()
+            Using openedView As New UCallSheetView(dataView)
+                openedView.ReadProperties(iterator)
+                AssertOptions(openedView.CallSheetProperties)
             End Using
-        Finally
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", configHome)
-            Directory.Delete(tempFolder, True)
-        End Try
+
+            Workspace.AppSettings.CallSheetSaveOptions = True
+            view.Dispose()
+            Using newView As New UCallSheetView(dataView)
+                AssertOptions(newView.CallSheetProperties)
+            End Using
+        End Using
     End Sub
 
     Private Shared Sub AssertOptions(ByVal properties As CallSheetProperties)

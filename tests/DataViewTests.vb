@@ -3,43 +3,18 @@ Imports System.Linq
 Imports System.Reflection
 Imports Keyoti.RapidSpell
 
-' The tests set the application data folder for the whole process, share the main window's
-' default instance and wait on modal dialogs, so no two of them may run at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' The data view's item commands, imports, pictures, symbols, spelling and thesaurus, run as the
 ''' main window runs them (the command's Execute). The dialogs they open are answered by the steps
 ''' given to RunWithDialogs.
 ''' </summary>
 Public Class DataViewTests
-    Implements IDisposable
+    Inherits TestEnvironment
 
-    Private ReadOnly _configHome As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-    Private ReadOnly _tempFolder As String = Path.Combine(Path.GetTempPath(), "dataview" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        ' The user dictionary and settings go to a folder of the test's own.
-        Directory.CreateDirectory(_tempFolder)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _tempFolder)
-
-        ' The program looks for Dictionaries beside the running program, which under the test
-        ' runner is the runner's own folder; the build put them beside the tests.
-        Dim dictionaries As String = Path.Combine(Application.StartupPath, "Dictionaries")
-        If Not Directory.Exists(dictionaries) Then
-            Dim built As String() = Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dictionaries"))
-            Directory.CreateDirectory(dictionaries)
-            For Each dictionary As String In built
-                File.Copy(dictionary, Path.Combine(dictionaries, Path.GetFileName(dictionary)))
-            Next
-        End If
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         SpellingUtilities.IgnoreList.Clear()
         SpellingUtilities.ChangeAllList.Clear()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _configHome)
-        Directory.Delete(_tempFolder, True)
+        MyBase.Dispose()
     End Sub
 
 #Region "Helpers"
@@ -212,9 +187,9 @@ Public Class DataViewTests
     ''' </summary>
     <Fact>
     Public Sub DelimitedTextAndWordListImportAsRows()
-        Dim textFile As String = Path.Combine(_tempFolder, "words.txt")
+        Dim textFile As String = Path.Combine(TempFolder, "words.txt")
         File.WriteAllText(textFile, "big|large" & vbCrLf & vbCrLf & "hot" & vbCrLf)
-        Dim wordList As String = Path.Combine(_tempFolder, "fruit.vwl")
+        Dim wordList As String = Path.Combine(TempFolder, "fruit.vwl")
         File.WriteAllText(wordList, "<?xml version=""1.0""?><WordList xmlns=""http://www.zallalor.com"">" &
             "<Item><WORD>apple</WORD><CLUE>A red fruit</CLUE></Item><Item><WORD>pear</WORD></Item></WordList>")
         Dim importText As Action(Of Form) =
@@ -346,7 +321,7 @@ Public Class DataViewTests
     ''' </summary>
     <Fact>
     Public Sub DictionaryFromSettingsDecidesBadWords()
-        Dim settings As ApplicationSettings = Global.ZallaLor.RalraBex.My.MyProject.Forms.FormWorkspace.AppSettings
+        Dim settings As ApplicationSettings = Workspace.AppSettings
         Assert.Equal({"English (U.K.)", "English (U.S.)"}, SpellingUtilities.GetAvailableSpellCheckDictionaries().Cast(Of String)())
         Try
             settings.SpellingDictionaryName = "English (U.K.)"

@@ -1,40 +1,10 @@
-Imports System.IO
-
 ''' <summary>
 ''' Tests of the options grid (MyPropertyGridCollection on the SmartPropertyGrid stand-in) as the data
 ''' view and the card sheet options use it. The rows are worked through their editor controls, as a user
 ''' works them. The options files go to a temporary application data folder.
 ''' </summary>
 Public Class OptionsGridTests
-    Implements IDisposable
-
-    Private ReadOnly _configHome As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-    Private ReadOnly _tempFolder As String = Path.Combine(Path.GetTempPath(), "OptionsGridTests" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(_tempFolder)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _tempFolder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _configHome)
-        Directory.Delete(_tempFolder, True)
-    End Sub
-
-    ''' <summary>
-    ''' A Basic Addition data view as the program makes it. The spelling dictionaries are not in the
-    ''' test host's folder, so the view is made with none chosen.
-    ''' </summary>
-    Private Shared Function NewDataView() As UDataView
-        Dim myProject As Type = GetType(FormWorkspace).Assembly.GetType("ZallaLor.RalraBex.My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing, Nothing)
-        Dim settings As ApplicationSettings = CType(forms.GetType().GetProperty("FormWorkspace").GetValue(forms, Nothing), FormWorkspace).AppSettings
-        Dim dictionaryName As String = settings.SpellingDictionaryName
-        settings.SpellingDictionaryName = String.Empty
-        Dim view As New UDataView("Basic Addition", "math", 25)
-        settings.SpellingDictionaryName = dictionaryName
-        Return view
-    End Function
+    Inherits TestEnvironment
 
     ''' <summary>
     ''' The first editor control of type T in the grid row whose label is label.
@@ -75,7 +45,7 @@ Public Class OptionsGridTests
     ''' </summary>
     <Fact>
     Public Sub NumberOfItemsRegeneratesOrIsRefused()
-        Using view As UDataView = NewDataView()
+        Using view As New UDataView("Basic Addition", "math", 25)
             Dim game As AdditionGame = DirectCast(view.GameGenerator, AdditionGame)
             Dim upDown As NumericUpDown = FindEditor(Of NumericUpDown)(view.MyPropertyGrid, "Number of Items")
             Assert.Equal(50D, upDown.Value)
@@ -121,13 +91,13 @@ Public Class OptionsGridTests
     ''' </summary>
     <Fact>
     Public Sub OptionsAndExpansionComeBack()
-        Using view As UDataView = NewDataView()
+        Using view As New UDataView("Basic Addition", "math", 25)
             FindEditor(Of NumericUpDown)(view.MyPropertyGrid, "Number of Items").Value = 30
             view.MyPropertyGrid.ExpandAllProperties(False)
             view.Close()
         End Using
 
-        Using view As UDataView = NewDataView()
+        Using view As New UDataView("Basic Addition", "math", 25)
             Dim grid As MyPropertyGridCollection = view.MyPropertyGrid
             Assert.Equal(30D, FindEditor(Of NumericUpDown)(grid, "Number of Items").Value)
             Assert.Equal(4, grid.Categories.Length)

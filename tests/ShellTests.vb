@@ -7,29 +7,7 @@ Imports System.IO
 ''' its FormWorkspace default instance, which the tests reach as the program does.
 ''' </summary>
 Public Class ShellTests
-
-    Private Shared ReadOnly Property Workspace() As FormWorkspace
-        Get
-            Return Global.ZallaLor.RalraBex.My.MyProject.Forms.FormWorkspace
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' Runs the test with the application data folder (settings, saved options) in a new temporary
-    ''' folder, which the test's files also use.
-    ''' </summary>
-    Private Shared Sub InTempAppData(ByVal test As Action(Of String))
-        Dim configHome As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-        Dim tempFolder As String = Path.Combine(Path.GetTempPath(), "shell" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(tempFolder)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", tempFolder)
-        Try
-            test(tempFolder)
-        Finally
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", configHome)
-            Directory.Delete(tempFolder, True)
-        End Try
-    End Sub
+    Inherits TestEnvironment
 
     ''' <summary>
     ''' A saved math game opens with the same items, active flags and generator options (not those
@@ -38,42 +16,39 @@ Public Class ShellTests
     ''' </summary>
     <Fact>
     Public Sub SavedGameOpensWithItemsFlagsAndOptions()
-        InTempAppData(
-            Sub(folder As String)
-                Dim filePath As String = Path.Combine(folder, "Addition.bingo")
-                Dim answers As New List(Of String)
-                Dim flags As New List(Of Boolean)
-                Using saved As New UGameDoc("Basic Addition", "math", 25)
-                    CType(saved.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh = 5
-                    saved.DataView.GameData(0).Answer = "changed"
-                    saved.DataView.GameData(1).Active = False
-                    saved.DataView.ShowData()
-                    Assert.True(Workspace.SaveGame(saved, filePath))
-                    For Each item As GameDataItem In saved.DataView.GameData
-                        answers.Add(item.Answer)
-                        flags.Add(item.Active)
-                    Next
-                End Using
-                Assert.Equal(2, FileUtilities.IsCompatibleDocumentFile(filePath))
+        Dim filePath As String = Path.Combine(TempFolder, "Addition.bingo")
+        Dim answers As New List(Of String)
+        Dim flags As New List(Of Boolean)
+        Using saved As New UGameDoc("Basic Addition", "math", 25)
+            CType(saved.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh = 5
+            saved.DataView.GameData(0).Answer = "changed"
+            saved.DataView.GameData(1).Active = False
+            saved.DataView.ShowData()
+            Assert.True(Workspace.SaveGame(saved, filePath))
+            For Each item As GameDataItem In saved.DataView.GameData
+                answers.Add(item.Answer)
+                flags.Add(item.Active)
+            Next
+        End Using
+        Assert.Equal(2, FileUtilities.IsCompatibleDocumentFile(filePath))
 
-                Workspace.OpenGame(filePath)
-                Dim opened As UGameDoc = Workspace.ActiveGameDocument
-                Assert.Equal("Basic Addition", opened.GameName)
-                Assert.Equal(filePath, opened.FilePath)
-                Assert.False(opened.Modified)
-                Assert.Equal(5L, CType(opened.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh)
-                opened.DataView.UpdateGameData()
-                Assert.Equal(answers.Count, opened.DataView.GameData.Count)
-                For index As Integer = 0 To answers.Count - 1
-                    Assert.Equal(answers(index), opened.DataView.GameData(index).Answer)
-                    Assert.Equal(flags(index), opened.DataView.GameData(index).Active)
-                Next
-                Assert.Equal(filePath, Workspace.AppSettings.RecentDocuments(0).FilePath)
+        Workspace.OpenGame(filePath)
+        Dim opened As UGameDoc = Workspace.ActiveGameDocument
+        Assert.Equal("Basic Addition", opened.GameName)
+        Assert.Equal(filePath, opened.FilePath)
+        Assert.False(opened.Modified)
+        Assert.Equal(5L, CType(opened.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh)
+        opened.DataView.UpdateGameData()
+        Assert.Equal(answers.Count, opened.DataView.GameData.Count)
+        For index As Integer = 0 To answers.Count - 1
+            Assert.Equal(answers(index), opened.DataView.GameData(index).Answer)
+            Assert.Equal(flags(index), opened.DataView.GameData(index).Active)
+        Next
+        Assert.Equal(filePath, Workspace.AppSettings.RecentDocuments(0).FilePath)
 
-                Assert.True(Workspace.CloseGame(opened))
-                Assert.DoesNotContain(opened, Workspace.GameDocuments)
-                Assert.True(File.Exists(FileUtilities.AcquireApplicationDataPath() & "\addition.xml"))
-            End Sub)
+        Assert.True(Workspace.CloseGame(opened))
+        Assert.DoesNotContain(opened, Workspace.GameDocuments)
+        Assert.True(File.Exists(FileUtilities.AcquireApplicationDataPath() & "\addition.xml"))
     End Sub
 
     ''' <summary>
@@ -83,34 +58,31 @@ Public Class ShellTests
     ''' </summary>
     <Fact>
     Public Sub EarlierVersionGameOpensAndOtherFilesAreRefused()
-        InTempAppData(
-            Sub(folder As String)
-                Dim textPath As String = Path.Combine(folder, "notes.bingo")
-                File.WriteAllText(textPath, "not a game")
-                Assert.Equal(0, FileUtilities.IsCompatibleDocumentFile(textPath))
-                Dim xmlPath As String = Path.Combine(folder, "other.xml")
-                File.WriteAllText(xmlPath, "<Other><Version>2.0</Version></Other>")
-                Assert.Equal(0, FileUtilities.IsCompatibleDocumentFile(xmlPath))
+        Dim textPath As String = Path.Combine(TempFolder, "notes.bingo")
+        File.WriteAllText(textPath, "not a game")
+        Assert.Equal(0, FileUtilities.IsCompatibleDocumentFile(textPath))
+        Dim xmlPath As String = Path.Combine(TempFolder, "other.xml")
+        File.WriteAllText(xmlPath, "<Other><Version>2.0</Version></Other>")
+        Assert.Equal(0, FileUtilities.IsCompatibleDocumentFile(xmlPath))
 
-                Dim legacyPath As String = Path.Combine(folder, "Pets.bingo")
-                File.WriteAllText(legacyPath, "<Game><ApplicationInfo xmlns=""http://www.zallalor.com""><Version>1.2</Version></ApplicationInfo>" &
-                    "<DataColumn><DataItem><Answer>cat</Answer><Question>purrs</Question></DataItem>" &
-                    "<DataItem><Answer> </Answer><Question>blank</Question></DataItem></DataColumn>" &
-                    "<DataColumn><DataItem><Answer>owl</Answer><Question>hoots</Question></DataItem></DataColumn></Game>")
-                Assert.Equal(1, FileUtilities.IsCompatibleDocumentFile(legacyPath))
+        Dim legacyPath As String = Path.Combine(TempFolder, "Pets.bingo")
+        File.WriteAllText(legacyPath, "<Game><ApplicationInfo xmlns=""http://www.zallalor.com""><Version>1.2</Version></ApplicationInfo>" &
+            "<DataColumn><DataItem><Answer>cat</Answer><Question>purrs</Question></DataItem>" &
+            "<DataItem><Answer> </Answer><Question>blank</Question></DataItem></DataColumn>" &
+            "<DataColumn><DataItem><Answer>owl</Answer><Question>hoots</Question></DataItem></DataColumn></Game>")
+        Assert.Equal(1, FileUtilities.IsCompatibleDocumentFile(legacyPath))
 
-                Workspace.OpenGame(legacyPath)
-                Dim opened As UGameDoc = Workspace.ActiveGameDocument
-                Assert.Equal("Pets", opened.GameName)
-                Assert.Equal(String.Empty, opened.FilePath)
-                opened.DataView.UpdateGameData()
-                Assert.Equal(2, opened.DataView.GameData.Count)
-                Assert.Equal("owl", opened.DataView.GameData(1).Answer)
-                Assert.Equal("hoots", opened.DataView.GameData(1).Clue)
-                Assert.True(opened.DataView.GameData(0).Active AndAlso opened.DataView.GameData(1).Active)
-                Assert.Equal(legacyPath, Workspace.AppSettings.RecentDocuments(0).FilePath)
-                Assert.True(Workspace.CloseGame(opened))
-            End Sub)
+        Workspace.OpenGame(legacyPath)
+        Dim opened As UGameDoc = Workspace.ActiveGameDocument
+        Assert.Equal("Pets", opened.GameName)
+        Assert.Equal(String.Empty, opened.FilePath)
+        opened.DataView.UpdateGameData()
+        Assert.Equal(2, opened.DataView.GameData.Count)
+        Assert.Equal("owl", opened.DataView.GameData(1).Answer)
+        Assert.Equal("hoots", opened.DataView.GameData(1).Clue)
+        Assert.True(opened.DataView.GameData(0).Active AndAlso opened.DataView.GameData(1).Active)
+        Assert.Equal(legacyPath, Workspace.AppSettings.RecentDocuments(0).FilePath)
+        Assert.True(Workspace.CloseGame(opened))
     End Sub
 
     ''' <summary>
@@ -144,26 +116,23 @@ Public Class ShellTests
     ''' </summary>
     <Fact>
     Public Sub SettingsSurviveRestart()
-        InTempAppData(
-            Sub(folder As String)
-                Dim settings As New ApplicationSettings
-                settings.SaveReminder = 1
-                settings.SpellingDictionaryName = "English (U.K.)"
-                settings.DefaultDataGridFont = New Font(FontFamily.GenericSerif, 12, FontStyle.Bold)
-                Dim recentDoc As New RecentDocument
-                recentDoc.FilePath = Path.Combine(folder, "game.bingo")
-                settings.RecentDocuments.Add(recentDoc)
-                settings.WriteProperties()
+        Dim settings As New ApplicationSettings
+        settings.SaveReminder = 1
+        settings.SpellingDictionaryName = "English (U.K.)"
+        settings.DefaultDataGridFont = New Font(FontFamily.GenericSerif, 12, FontStyle.Bold)
+        Dim recentDoc As New RecentDocument
+        recentDoc.FilePath = Path.Combine(TempFolder, "game.bingo")
+        settings.RecentDocuments.Add(recentDoc)
+        settings.WriteProperties()
 
-                Dim restarted As New ApplicationSettings
-                restarted.ReadProperties()
-                Assert.Equal(1, restarted.SaveReminder)
-                Assert.Equal("English (U.K.)", restarted.SpellingDictionaryName)
-                Assert.Equal(FontFamily.GenericSerif.Name, restarted.DefaultDataGridFont.Name)
-                Assert.Equal(12.0F, restarted.DefaultDataGridFont.Size)
-                Assert.True(restarted.DefaultDataGridFont.Bold)
-                Assert.Equal(recentDoc.FilePath, restarted.RecentDocuments(0).FilePath)
-            End Sub)
+        Dim restarted As New ApplicationSettings
+        restarted.ReadProperties()
+        Assert.Equal(1, restarted.SaveReminder)
+        Assert.Equal("English (U.K.)", restarted.SpellingDictionaryName)
+        Assert.Equal(FontFamily.GenericSerif.Name, restarted.DefaultDataGridFont.Name)
+        Assert.Equal(12.0F, restarted.DefaultDataGridFont.Size)
+        Assert.True(restarted.DefaultDataGridFont.Bold)
+        Assert.Equal(recentDoc.FilePath, restarted.RecentDocuments(0).FilePath)
     End Sub
 
     ''' <summary>
