@@ -497,7 +497,14 @@ Public Class FormWorkspace
     End Sub
 
     Private Sub HelpContentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HelpContentsToolStripMenuItem.Click
-        Utilities.OpenInBrowser(Me, New Uri((Application.StartupPath & HelpFile).Replace("\"c, Path.DirectorySeparatorChar)))
+        ShowHelpFile(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the help file in the browser: Mono's Help.ShowHelp with a HelpNavigator opens nothing.
+    ''' </summary>
+    Public Sub ShowHelpFile(ByVal owner As IWin32Window)
+        Utilities.OpenInBrowser(owner, New Uri((Application.StartupPath & HelpFile).Replace("\"c, Path.DirectorySeparatorChar)))
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click

@@ -515,7 +515,7 @@ Public Class UDataView
             'Comes form altered value of data, which must be retrieved before generation
             ngp.NumericUpDownSelect.Value = m_activeItemCount
             'the maximum items on a card
-            ngp.NumericUpDownSelect.Maximum = DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0)
+            ngp.NumericUpDownSelect.Maximum = DataItemCount()
 
             Dim dialogResult As DialogResult = ngp.ShowDialog()
             If dialogResult = Windows.Forms.DialogResult.OK Then
@@ -537,7 +537,7 @@ Public Class UDataView
         ItemActivation(False)
 
         ' The first numberOfItems entries of the shuffled list become the rows to activate.
-        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0))
+        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(DataItemCount())
 
         'Activate the specified number of items
         For rowsGenerated As Integer = 0 To numberOfItems - 1
@@ -592,7 +592,7 @@ Public Class UDataView
         Me.DataGridView1.SuspendLayout()
 
         ' Stops before the placeholder, the last row when there is one.
-        For rowIndex As Integer = 0 To DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 2, 1)
+        For rowIndex As Integer = 0 To DataItemCount() - 1
             DataGridView1.Rows(rowIndex).Cells(1).Value = active
         Next rowIndex
 
@@ -628,9 +628,15 @@ Public Class UDataView
         Return count
     End Function
 
+    ''' <summary>
+    ''' The rows that hold items: all rows but the new-row placeholder, when there is one.
+    ''' </summary>
+    Private Function DataItemCount() As Integer
+        Return DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0)
+    End Function
+
     Private Sub UpdateItemCounts()
-        ' Subtracts one for the new-row placeholder, when there is one.
-        ToolStripLabelTotalItems.Text = "Total Items:  " & DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0)
+        ToolStripLabelTotalItems.Text = "Total Items:  " & DataItemCount()
         m_activeItemCount = ItemActivationCount()
         ToolStripLabelActiveItems.Text = "Active Items:  " & m_activeItemCount
     End Sub
@@ -1556,7 +1562,7 @@ Public Class UDataView
             For counter = 0 To wordlistCollection.Count - 1
 
                 If GlobalVariables.MyGlobalVariables.Limited Then
-                    If DataGridView1.RowCount - If(DataGridView1.AllowUserToAddRows, 1, 0) >= 25 Then Exit For
+                    If DataItemCount() >= 25 Then Exit For
                 End If
 
                 Dim itemList As ArrayList = CType((wordlistCollection.Item(counter)), ArrayList)
@@ -1789,7 +1795,7 @@ Public Class UDataView
                 If GlobalVariables.MyGlobalVariables.Limited Then
                     ' The import stops at the limited-edition cap of 25 items, the placeholder
                     ' row not counted.
-                    If DataGridView1.RowCount - If(DataGridView1.AllowUserToAddRows, 1, 0) >= 25 Then Exit For
+                    If DataItemCount() >= 25 Then Exit For
                 End If
                 'Split the textline by the delimiter
                 Dim itemList() As String = Split(stringArray(counter), delimiter)

@@ -42,9 +42,8 @@ Public Class UStartPage
     End Sub
 
     Private Sub MetroTileItemHelp_Click(sender As Object, e As System.EventArgs) Handles MetroTileItemHelp.Click
-        ' StartupPath has no trailing separator, so HelpFile must begin with one. The help file is
-        ' a web page for the browser: Mono's Help.ShowHelp with a HelpNavigator opens nothing.
-        Utilities.OpenInBrowser(Me, New Uri((Application.StartupPath & FormWorkspace.HelpFile).Replace("\"c, IO.Path.DirectorySeparatorChar)))
+        ' StartupPath has no trailing separator, so HelpFile must begin with one.
+        FormWorkspace.ShowHelpFile(Me)
     End Sub
 
     Private Sub MetroTileItemWebsite_Click(sender As Object, e As System.EventArgs) Handles MetroTileItemWebsite.Click
