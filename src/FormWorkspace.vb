@@ -597,7 +597,7 @@ Public Class FormWorkspace
         AddItemCommand("Import &Text...", Function(view) view.CommandImportText)
         AddItemCommand("Import &Word List...", Function(view) view.CommandImportVocabList)
         AddItemCommand(Nothing, Nothing)
-        AddItemCommand("S&ymbols...", Function(view) view.CommandQuickSymbols)
+        AddItemCommand("S&ymbols...", Function(view) view.CommandQuickSymbols, Function(view) view.CommandSymbols)
         AddItemCommand("Character &Map", Function(view) view.CommandCharacterMap)
         AddItemCommand(Nothing, Nothing)
         AddItemCommand("&Spelling...", Function(view) view.CommandSpelling)
@@ -606,16 +606,18 @@ Public Class FormWorkspace
     End Sub
 
     ''' <summary>
-    ''' Adds an entry that runs the command, or a separator when text is Nothing.
+    ''' Adds an entry that runs the command, or a separator when text is Nothing. The entry is
+    ''' enabled as enabledBy is, when given, else as the command is.
     ''' </summary>
-    Private Sub AddItemCommand(ByVal text As String, ByVal command As Func(Of UDataView, DevComponents.DotNetBar.Command))
+    Private Sub AddItemCommand(ByVal text As String, ByVal command As Func(Of UDataView, DevComponents.DotNetBar.Command), _
+    Optional ByVal enabledBy As Func(Of UDataView, DevComponents.DotNetBar.Command) = Nothing)
         If text Is Nothing Then
             ItemsToolStripMenuItem.DropDownItems.Add(New ToolStripSeparator)
             Exit Sub
         End If
         Dim item As New ToolStripMenuItem(text)
         AddHandler item.Click, Sub() If ActiveDataView() IsNot Nothing Then command(ActiveDataView()).Execute()
-        _itemCommands.Add(item, command)
+        _itemCommands.Add(item, If(enabledBy, command))
         ItemsToolStripMenuItem.DropDownItems.Add(item)
     End Sub
 

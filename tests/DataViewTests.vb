@@ -248,16 +248,40 @@ Public Class DataViewTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The main window's Items > Symbols... is greyed while no answer or clue is being edited, and
+    ''' while one is, pastes the chosen symbol at the caret.
+    ''' </summary>
     <Fact>
-    Public Sub SymbolIsPastedIntoAnAnswer()
-        Using view As UDataView = NewDataView("pi")
-            Using host As Form = ShowInForm(view)
-                Dim box As AYTTextBox = EditCell(view, 0, 2)
-                box.SelectionStart = 2
-                RunWithDialogs(Sub() view.CommandQuickSymbols.Execute(), Sub(dialog) ClickButton(dialog, "π"))
-                Assert.Equal("piπ", box.Text)
-            End Using
-        End Using
+    Public Sub SymbolsEntryPastesOnlyIntoAnEditedCell()
+        Workspace.Show()
+        Try
+            RunWithDialogs(AddressOf Workspace.NewGame,
+                Sub(dialog)
+                    Dim chooser As FormNewGame = DirectCast(dialog, FormNewGame)
+                    chooser.TreeViewGames.SelectedNode = chooser.TreeViewGames.Nodes(1).Nodes(11)
+                    chooser.ButtonOk.PerformClick()
+                End Sub)
+            Dim gameDoc As UGameDoc = Workspace.ActiveGameDocument
+            Dim itemsMenu As ToolStripMenuItem = Workspace.MenuStripMain.Items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = "&Items")
+            Dim symbols As ToolStripItem = itemsMenu.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "S&ymbols...")
+            itemsMenu.ShowDropDown()
+            Assert.False(symbols.Enabled)
+            symbols.PerformClick()
+            itemsMenu.HideDropDown()
+
+            Dim box As AYTTextBox = EditCell(gameDoc.DataView, 0, 2)
+            box.Text = "tiny"
+            box.SelectionStart = 4
+            itemsMenu.ShowDropDown()
+            Assert.True(symbols.Enabled)
+            RunWithDialogs(AddressOf symbols.PerformClick, Sub(dialog) ClickButton(dialog, "½"))
+            Assert.Equal("tiny½", box.Text)
+            gameDoc.Modified = False
+            Assert.True(Workspace.CloseGame(gameDoc))
+        Finally
+            Workspace.Hide()
+        End Try
     End Sub
 
     ''' <summary>
