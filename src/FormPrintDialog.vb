@@ -226,7 +226,14 @@ Public Class FormPrintDialog
 
         ' GetHdevmode allocates a new global memory block that this method must free. The lock,
         ' unlock and free calls below have to stay paired with it.
-        Dim hdevmode As IntPtr = settings.GetHdevmode(settings.DefaultPageSettings)
+        Dim hdevmode As IntPtr
+        Try
+            hdevmode = settings.GetHdevmode(settings.DefaultPageSettings)
+        Catch ex As NotImplementedException
+            ' Raised by Mono, which has no printer driver dialogs.
+            Call Utilities.ShowInfoMessage(Me, "Printer properties dialog could not be shown on system.")
+            Exit Sub
+        End Try
         Dim hc As Integer
         Dim pDevMode As IntPtr = NativeMethods.GlobalLock(hdevmode)
 

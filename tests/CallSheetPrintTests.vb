@@ -240,7 +240,8 @@ Public Class CallSheetPrintTests
 
     ''' <summary>
     ''' The print dialog works on its own copy of each document's printer settings, so a change
-    ''' made in the dialog reaches a document only through the printer changed events.
+    ''' made in the dialog reaches a document only through the printer changed events. Where the
+    ''' printer's properties dialog cannot be shown, Properties... says so and the dialog stays.
     ''' </summary>
     <Fact>
     Public Sub PrintDialogCopiesThePrinterSettings()
@@ -255,6 +256,10 @@ Public Class CallSheetPrintTests
             dialog.MyCallSheetPrinterSettings.Copies = 3
             Assert.False(callDocument.PrinterSettings.DefaultPageSettings.Landscape)
             Assert.Equal(1, CInt(callDocument.PrinterSettings.Copies))
+
+            dialog.Show()
+            RunWithDialogs(AddressOf dialog.ButtonCardSheetPrinterProperties.PerformClick, Sub(message) message.Close())
+            Assert.True(dialog.Visible)
         End Using
     End Sub
 

@@ -61,43 +61,6 @@ Public Class DataViewTests
             .Select(Function(r) CStr(If(r.Cells(2).Value, ""))).ToArray()
     End Function
 
-    ''' <summary>
-    ''' Runs the command while a timer hands each window that opens, in turn, to the next step. A
-    ''' window with no step left is closed and counted as unexpected.
-    ''' </summary>
-    Private Shared Sub RunWithDialogs(ByVal command As Action, ByVal ParamArray steps As Action(Of Form)())
-        Dim pending As New Queue(Of Action(Of Form))(steps)
-        Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
-        Dim unexpected As New List(Of String)
-        Dim failure As Exception = Nothing
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
-                    If dialog Is Nothing Then Exit Sub
-                    seen.Add(dialog)
-                    timer.Stop()
-                    Try
-                        If pending.Count = 0 OrElse failure IsNot Nothing Then
-                            unexpected.Add(dialog.GetType().Name & " " & dialog.Text)
-                            dialog.Close()
-                        Else
-                            pending.Dequeue()(dialog)
-                        End If
-                    Catch ex As Exception
-                        failure = ex
-                        dialog.Close()
-                    End Try
-                    timer.Start()
-                End Sub
-            timer.Start()
-            command()
-        End Using
-        If failure IsNot Nothing Then Throw New Exception("A dialog step failed", failure)
-        Assert.Empty(unexpected)
-        Assert.Empty(pending)
-    End Sub
-
     Private Shared Function FindControl(Of T As Control)(ByVal parent As Control, ByVal predicate As Func(Of T, Boolean)) As T
         For Each child As Control In parent.Controls
             If TypeOf child Is T AndAlso predicate(DirectCast(child, T)) Then Return DirectCast(child, T)

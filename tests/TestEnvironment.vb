@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Linq
 
 ' The tests set the application data folder for the whole process, share the main window's
 ' default instance and wait on modal dialogs, so no two of them may run at once.
@@ -46,5 +47,42 @@ Public MustInherit Class TestEnvironment
             Return Global.ZallaLor.RalraBex.My.MyProject.Forms.FormWorkspace
         End Get
     End Property
+
+    ''' <summary>
+    ''' Runs the command while a timer hands each window that opens, in turn, to the next step. A
+    ''' window with no step left is closed and counted as unexpected.
+    ''' </summary>
+    Protected Shared Sub RunWithDialogs(ByVal command As Action, ByVal ParamArray steps As Action(Of Form)())
+        Dim pending As New Queue(Of Action(Of Form))(steps)
+        Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim unexpected As New List(Of String)
+        Dim failure As Exception = Nothing
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
+                    If dialog Is Nothing Then Exit Sub
+                    seen.Add(dialog)
+                    timer.Stop()
+                    Try
+                        If pending.Count = 0 OrElse failure IsNot Nothing Then
+                            unexpected.Add(dialog.GetType().Name & " " & dialog.Text)
+                            dialog.Close()
+                        Else
+                            pending.Dequeue()(dialog)
+                        End If
+                    Catch ex As Exception
+                        failure = ex
+                        dialog.Close()
+                    End Try
+                    timer.Start()
+                End Sub
+            timer.Start()
+            command()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("A dialog step failed", failure)
+        Assert.Empty(unexpected)
+        Assert.Empty(pending)
+    End Sub
 
 End Class
