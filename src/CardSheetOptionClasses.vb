@@ -167,6 +167,9 @@ Public Class CardSizePropertiesLimited
     Public Function ReadProperties(ByVal iterator As XPath.XPathNodeIterator) _
     As Boolean
         XmlUtilities.ReadProperties(iterator, Me, "CardSizeLimited")
+        ' The Limited edition's card size stays within the grid's 1 to 5 whatever a file says.
+        _columns = System.Math.Min(System.Math.Max(_columns, 1), 5)
+        _rows = System.Math.Min(System.Math.Max(_rows, 1), 5)
         Return True
     End Function
 

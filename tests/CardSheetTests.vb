@@ -194,6 +194,26 @@ Public Class CardSheetTests
     End Sub
 
     ''' <summary>
+    ''' The Limited edition's card size read from a file stays within the grid's 1 to 5.
+    ''' </summary>
+    <Theory>
+    <InlineData(7, 7, 5, 5)>
+    <InlineData(4, 3, 4, 3)>
+    Public Sub LimitedCardSizeFromAFileStaysWithinFive(ByVal columns As Integer, ByVal rows As Integer, ByVal cardColumns As Integer, ByVal cardRows As Integer)
+        Dim xml As String = "<CardSheet xmlns=""http://www.zallalor.com""><CardSizeLimited><Columns>" & columns &
+            "</Columns><Rows>" & rows & "</Rows></CardSizeLimited></CardSheet>"
+        Dim iterator As XPathNodeIterator = New XPathDocument(New StringReader(xml)).CreateNavigator.SelectDescendants("CardSheet", "http://www.zallalor.com", True)
+        Assert.True(iterator.MoveNext())
+        Dim properties As New CardSheetProperties
+        properties.ReadProperties(iterator)
+
+        Dim table As CardTable = UCardSheetView.BuildCardPages(properties, ClassicItems(), True, New Random(1))(0).CardTables(0)
+        Assert.Equal(cardColumns, table.Columns.Count)
+        ' The column headers take a row above the card's rows.
+        Assert.Equal(cardRows + 1, table.Rows.Count)
+    End Sub
+
+    ''' <summary>
     ''' Counts the banner's lime green in a page drawn at full size.
     ''' </summary>
     Private Shared Function BannerPixels(ByVal canPrintForLimited As Boolean, ByVal drawToPrinter As Boolean) As Integer
