@@ -106,6 +106,8 @@ Public Class UDataView
         InitializeComponent()
         Me.Dock = DockStyle.Fill
         Me.DataGridView1.Font = FormWorkspace.AppSettings.DefaultDataGridFont
+        ' Mono does not carry the grid font over to the designer's cell style font.
+        Me.DataGridView1.DefaultCellStyle.Font = Me.DataGridView1.Font
 
         'Setup drop down menus for editing column
         Dim comboColumn As DataGridViewComboBoxExColumn = DirectCast(DataGridView1.Columns(5), DataGridViewComboBoxExColumn)
@@ -133,6 +135,8 @@ Public Class UDataView
         InitializeComponent()
         Me.Dock = DockStyle.Fill
         Me.DataGridView1.Font = FormWorkspace.AppSettings.DefaultDataGridFont
+        ' Mono does not carry the grid font over to the designer's cell style font.
+        Me.DataGridView1.DefaultCellStyle.Font = Me.DataGridView1.Font
 
         Dim comboColumn As DataGridViewComboBoxExColumn = DirectCast(DataGridView1.Columns(5), DataGridViewComboBoxExColumn)
         comboColumn.Items.AddRange(GetComboItems)

@@ -328,6 +328,28 @@ Public Class DataViewTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The grid font of the settings reaches the answers and clues of a game made afterwards; a
+    ''' game already open keeps its font.
+    ''' </summary>
+    <Fact>
+    Public Sub GridFontReachesTheCellsOfLaterGames()
+        Dim settings As ApplicationSettings = Workspace.AppSettings
+        Dim kept As Font = settings.DefaultDataGridFont
+        Using before As UDataView = NewDataView("small")
+            Try
+                settings.DefaultDataGridFont = New Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold)
+                Using after As UDataView = NewDataView("big")
+                    Dim font As Font = after.DataGridView1.Rows(0).Cells(4).InheritedStyle.Font
+                    Assert.True(font.Size = 14 AndAlso font.Bold)
+                End Using
+                Assert.Equal(kept.Size, before.DataGridView1.Rows(0).Cells(2).InheritedStyle.Font.Size)
+            Finally
+                settings.DefaultDataGridFont = kept
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ThesaurusReplacesTheWordWithASynonym()
         Using view As UDataView = NewDataView("a big dog", "cat")
