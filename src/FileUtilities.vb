@@ -316,8 +316,8 @@ Module FileUtilities
             Else
                 If versionInfo.ApplicationName.Contains("Schoolhouse Bingo") Then
                     If versionInfo.Version <> String.Empty Then
-                        ' Only the first character is read, e.g. "2.1.0" gives 2. CInt throws on a
-                        ' non-digit, and the Finally block does not catch it.
+                        ' Only the first character is read, e.g. "2.1.0" gives 2. A non-digit is
+                        ' caught below and gives 0.
                         Return CInt(versionInfo.Version.Substring(0, 1))
                     Else
                         ' MajorVersion is 0 when its element is absent, which is the same result
@@ -327,6 +327,8 @@ Module FileUtilities
                 End If
             End If
 
+            Return 0
+        Catch ex As InvalidCastException
             Return 0
         Finally
             If versionInfo IsNot Nothing Then

@@ -456,6 +456,11 @@ Public Class FormWorkspace
         UpdateGameCommands()
     End Sub
 
+    Private Sub TabControlDocuments_Deselecting(ByVal sender As Object, ByVal e As TabControlCancelEventArgs) Handles TabControlDocuments.Deselecting
+        ' Leaving a game's tab commits its data view as leaving the data view for a sheet does.
+        If ActiveGameDocument IsNot Nothing AndAlso ActiveGameDocument.ViewIndex = 0 Then ActiveGameDocument.CommitDataView()
+    End Sub
+
     Private Sub NewToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         NewGame()
     End Sub

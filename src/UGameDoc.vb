@@ -156,22 +156,7 @@ Public Class UGameDoc
         Next
 
         ' Leaving the data view commits its edits, so the sheets are made from what is shown.
-        ' Mono's grid reports the edited cell as changed on every commit, so only a cell the user
-        ' changed marks the game as changed and the sheets as to be made again.
-        If viewIndex <> 0 AndAlso _viewIndex = 0 Then
-            Dim grid As DataGridView = _dataView.DataGridView1
-            Dim edited As Boolean = grid.IsCurrentCellDirty OrElse _
-                (grid.EditingControl IsNot Nothing AndAlso grid.EditingControl.Text <> CStr(grid.CurrentCell.Value))
-            Dim modified As Boolean = Me.Modified
-            Dim cardSheetMustRedraw As Boolean = _dataView.CardSheetMustRedraw
-            Dim callSheetMustRedraw As Boolean = _dataView.CallSheetMustRedraw
-            _dataView.UpdateGameData()
-            If Not edited Then
-                Me.Modified = modified
-                _dataView.CardSheetMustRedraw = cardSheetMustRedraw
-                _dataView.CallSheetMustRedraw = callSheetMustRedraw
-            End If
-        End If
+        If viewIndex <> 0 AndAlso _viewIndex = 0 Then CommitDataView()
         _viewIndex = viewIndex
         _panelViews.Controls.Clear()
         _panelViews.Controls.Add(views(viewIndex))
@@ -179,6 +164,26 @@ Public Class UGameDoc
         If viewIndex = 2 Then _callSheetView.RefreshView()
 
         RaiseEvent ViewChanged(Me, New ViewChangedEventArgs(viewIndex))
+    End Sub
+
+    ''' <summary>
+    ''' Commits the data view's edits into its items, as leaving the data view does. Mono's grid
+    ''' reports the edited cell as changed on every commit, so only a cell the user changed marks
+    ''' the game as changed and the sheets as to be made again.
+    ''' </summary>
+    Public Sub CommitDataView()
+        Dim grid As DataGridView = _dataView.DataGridView1
+        Dim edited As Boolean = grid.IsCurrentCellDirty OrElse _
+            (grid.EditingControl IsNot Nothing AndAlso grid.EditingControl.Text <> CStr(grid.CurrentCell.Value))
+        Dim modified As Boolean = Me.Modified
+        Dim cardSheetMustRedraw As Boolean = _dataView.CardSheetMustRedraw
+        Dim callSheetMustRedraw As Boolean = _dataView.CallSheetMustRedraw
+        _dataView.UpdateGameData()
+        If Not edited Then
+            Me.Modified = modified
+            _dataView.CardSheetMustRedraw = cardSheetMustRedraw
+            _dataView.CallSheetMustRedraw = callSheetMustRedraw
+        End If
     End Sub
 
     Private Sub DataView_DataChanged(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -38,7 +38,7 @@ Public Class ShellTests
         Assert.Equal(filePath, opened.FilePath)
         Assert.False(opened.Modified)
         Assert.Equal(5L, CType(opened.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh)
-        opened.DataView.UpdateGameData()
+        opened.CommitDataView()
         Assert.Equal(answers.Count, opened.DataView.GameData.Count)
         For index As Integer = 0 To answers.Count - 1
             Assert.Equal(answers(index), opened.DataView.GameData(index).Answer)
@@ -52,7 +52,8 @@ Public Class ShellTests
     End Sub
 
     ''' <summary>
-    ''' Only files with an ApplicationInfo are games: a game of the earlier version (a version and
+    ''' Only files with an ApplicationInfo and a version that reads as one are games (others are
+    ''' refused with a message): a game of the earlier version (a version and
     ''' no application name) opens with its non-blank items, all active, and keeps no file of its
     ''' own so that saving does not overwrite it.
     ''' </summary>
@@ -64,6 +65,11 @@ Public Class ShellTests
         Dim xmlPath As String = Path.Combine(TempFolder, "other.xml")
         File.WriteAllText(xmlPath, "<Other><Version>2.0</Version></Other>")
         Assert.Equal(0, FileUtilities.IsCompatibleDocumentFile(xmlPath))
+        Dim badVersionPath As String = Path.Combine(TempFolder, "bad.bingo")
+        File.WriteAllText(badVersionPath, "<Game><ApplicationInfo xmlns=""http://www.zallalor.com""><Application>Schoolhouse Bingo</Application>" &
+            "<Version>abc</Version></ApplicationInfo></Game>")
+        RunWithDialogs(Sub() Workspace.OpenGame(badVersionPath), Sub(message) message.Close())
+        Assert.Empty(Workspace.GameDocuments)
 
         Dim legacyPath As String = Path.Combine(TempFolder, "Pets.bingo")
         File.WriteAllText(legacyPath, "<Game><ApplicationInfo xmlns=""http://www.zallalor.com""><Version>1.2</Version></ApplicationInfo>" &
@@ -76,13 +82,49 @@ Public Class ShellTests
         Dim opened As UGameDoc = Workspace.ActiveGameDocument
         Assert.Equal("Pets", opened.GameName)
         Assert.Equal(String.Empty, opened.FilePath)
-        opened.DataView.UpdateGameData()
+        opened.CommitDataView()
         Assert.Equal(2, opened.DataView.GameData.Count)
         Assert.Equal("owl", opened.DataView.GameData(1).Answer)
         Assert.Equal("hoots", opened.DataView.GameData(1).Clue)
         Assert.True(opened.DataView.GameData(0).Active AndAlso opened.DataView.GameData(1).Active)
         Assert.Equal(legacyPath, Workspace.AppSettings.RecentDocuments(0).FilePath)
         Assert.True(Workspace.CloseGame(opened))
+    End Sub
+
+    ''' <summary>
+    ''' Leaving a game's tab for the start page commits its grid, but marks the game as changed only
+    ''' when a cell was edited.
+    ''' </summary>
+    <Fact>
+    Public Sub TabSwitchMarksOnlyAnEditedGameAsChanged()
+        Dim filePath As String = Path.Combine(TempFolder, "Synonyms.bingo")
+        Using saved As New UGameDoc("Synonyms", "vocab", 25)
+            saved.DataView.ShowData()
+            Assert.True(Workspace.SaveGame(saved, filePath))
+        End Using
+        Workspace.Show()
+        Try
+            Workspace.OpenGame(filePath)
+            Dim opened As UGameDoc = Workspace.ActiveGameDocument
+            Dim tabs As TabControl = Workspace.TabControlDocuments
+            Dim gameTab As TabPage = tabs.SelectedTab
+            Dim grid As DataGridView = opened.DataView.DataGridView1
+            grid.Focus()
+            Application.DoEvents()
+            tabs.SelectedTab = Workspace.TabPageStart
+            tabs.SelectedTab = gameTab
+            Assert.False(opened.Modified)
+
+            grid.CurrentCell = grid.Rows(0).Cells(2)
+            grid.BeginEdit(False)
+            grid.EditingControl.Text = "changed"
+            tabs.SelectedTab = Workspace.TabPageStart
+            Assert.True(opened.Modified)
+            opened.Modified = False
+            Assert.True(Workspace.CloseGame(opened))
+        Finally
+            Workspace.Hide()
+        End Try
     End Sub
 
     ''' <summary>
