@@ -1666,8 +1666,8 @@ Public Class UDataView
             If iterator.Count = 0 Then
                 iterator = nav.SelectDescendants("Wordlist", "http://www.zallalor.com", False)
             End If
-            ' Moves to the first match, and only its children are read.
-            iterator.MoveNext()
+            ' Moves to the first match, and only its children are read. No match: no word list.
+            If Not iterator.MoveNext() Then Return wordListCollection
 
             Dim currentNav As XPathNavigator = iterator.Current
             Dim nodeIterator As XPathNodeIterator = currentNav.SelectChildren(XPathNodeType.Element)

@@ -145,8 +145,8 @@ Public Class DataViewTests
     End Sub
 
     ''' <summary>
-    ''' Both imports add active rows with column "Any"; in the Limited edition they stop at 25
-    ''' items and leave a full grid's last row as it was.
+    ''' Both imports add active rows with column "Any" (a file without a word list adds none); in
+    ''' the Limited edition they stop at 25 items and leave a full grid's last row as it was.
     ''' </summary>
     <Fact>
     Public Sub DelimitedTextAndWordListImportAsRows()
@@ -155,6 +155,8 @@ Public Class DataViewTests
         Dim wordList As String = Path.Combine(TempFolder, "fruit.vwl")
         File.WriteAllText(wordList, "<?xml version=""1.0""?><WordList xmlns=""http://www.zallalor.com"">" &
             "<Item><WORD>apple</WORD><CLUE>A red fruit</CLUE></Item><Item><WORD>pear</WORD></Item></WordList>")
+        Dim otherXml As String = Path.Combine(TempFolder, "other.vwl")
+        File.WriteAllText(otherXml, "<Other><Thing>x</Thing></Other>")
         Dim importText As Action(Of Form) =
             Sub(dialog)
                 Dim delimiter As FormImportDelimiter = DirectCast(dialog, FormImportDelimiter)
@@ -166,6 +168,8 @@ Public Class DataViewTests
         Using view As UDataView = NewDataView("cat")
             RunWithDialogs(Sub() view.CommandImportText.Execute(), importText, Sub(dialog) OpenFile(dialog, textFile))
             RunWithDialogs(Sub() view.CommandImportVocabList.Execute(), Sub(dialog) OpenFile(dialog, wordList))
+            ' A file without a word list is refused with a message and adds nothing.
+            RunWithDialogs(Sub() view.CommandImportVocabList.Execute(), Sub(dialog) OpenFile(dialog, otherXml), Sub(message) message.Close())
 
             Dim rows As DataGridViewRow() = view.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToArray()
             Assert.Equal({"cat", "big", "hot", "apple", "pear"}, Answers(view))
