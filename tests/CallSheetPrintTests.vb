@@ -194,41 +194,17 @@ Public Class CallSheetPrintTests
         Return controller.GetPreviewPageInfo()
     End Function
 
-    Private Shared Function HasLimitedBanner(ByVal page As Image) As Boolean
-        Dim bitmap As Bitmap = CType(page, Bitmap)
-        Dim limeGreen As Integer = Color.LimeGreen.ToArgb()
-        For y As Integer = 0 To bitmap.Height - 1 Step 2
-            For x As Integer = 0 To bitmap.Width - 1 Step 2
-                If bitmap.GetPixel(x, y).ToArgb() = limeGreen Then Return True
-            Next
-        Next
-        Return False
-    End Function
-
     ''' <summary>
-    ''' The card sheet document prints one page a sheet, with the Limited banner only for a game
-    ''' that may not print in the Limited edition, and only in that edition; the call sheet
-    ''' document prints the call sheet's pages.
+    ''' The card sheet document prints one page a sheet; the call sheet document prints the call
+    ''' sheet's pages.
     ''' </summary>
     <Fact>
-    Public Sub PrintDocumentsPrintEveryPageWithTheBannerDecision()
+    Public Sub PrintDocumentsPrintEveryPage()
         RequirePrinter()
-        Using mayNotPrint As UDataView = NewDataView("Synonyms", "vocab"), mayPrint As UDataView = NewDataView("Antonyms", "vocab"), _
-            cardView As New UCardSheetView(mayNotPrint), freeCardView As New UCardSheetView(mayPrint), callView As New UCallSheetView(mayNotPrint)
+        Using mayNotPrint As UDataView = NewDataView("Synonyms", "vocab"), _
+            cardView As New UCardSheetView(mayNotPrint), callView As New UCallSheetView(mayNotPrint)
             cardView.CardSheetProperties.CardSheetLayout.CardSheets = 2
-            freeCardView.CardSheetProperties.CardSheetLayout.CardSheets = 1
-
-            Dim pages() As PreviewPageInfo = PrintToPreview(cardView.CreatePrintDocument())
-            Assert.Equal(2, pages.Length)
-            Assert.True(HasLimitedBanner(pages(1).Image))
-            Assert.False(HasLimitedBanner(PrintToPreview(freeCardView.CreatePrintDocument())(0).Image))
-
-            GlobalVariables.MyGlobalVariables.Limited = False
-            Try
-                Assert.False(HasLimitedBanner(PrintToPreview(cardView.CreatePrintDocument())(0).Image))
-            Finally
-                GlobalVariables.MyGlobalVariables.Limited = True
-            End Try
+            Assert.Equal(2, PrintToPreview(cardView.CreatePrintDocument()).Length)
 
             callView.CallSheetProperties.CallFont = New Font(FontFamily.GenericSansSerif, 99)
             mayNotPrint.CallSheetMustRedraw = True

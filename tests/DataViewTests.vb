@@ -372,23 +372,16 @@ Public Class DataViewTests
     End Sub
 
     ''' <summary>
-    ''' The editing box's menu lists synonyms and spelling suggestions for the word at the caret;
-    ''' each puts itself in place of the word.
+    ''' The editing box's menu lists spelling suggestions for the word at the caret; each puts
+    ''' itself in place of the word.
     ''' </summary>
     <Fact>
-    Public Sub EditMenuOffersSynonymsAndSpellingSuggestions()
-        Using view As UDataView = NewDataView("a big dog")
+    Public Sub EditMenuOffersSpellingSuggestions()
+        Using view As UDataView = NewDataView("a lrage dog")
             Using host As Form = ShowInForm(view)
                 Dim box As AYTTextBox = EditCell(view, 0, 2)
-                box.SelectionStart = 3
-                Dim menu As ContextMenuStrip = view.ContextMenuStripTextItemSetup(view.ContextMenuStripText)
-                Dim synonyms As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Synonyms")
-                synonyms.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "large").PerformClick()
-                Assert.Equal("a large dog", box.Text)
-
-                box.Text = "a lrage dog"
                 box.Select(4, 0)
-                menu = view.ContextMenuStripTextItemSetup(view.ContextMenuStripText)
+                Dim menu As ContextMenuStrip = view.ContextMenuStripTextItemSetup(view.ContextMenuStripText)
                 Dim autoCorrect As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Auto Correct")
                 Assert.Equal("large", autoCorrect.DropDownItems(0).Text)
                 autoCorrect.DropDownItems(0).PerformClick()

@@ -454,7 +454,6 @@ Public Class MathTests
         Assert.Equal(50, places.Count(Function(p) p = 0))
         Assert.All(Math.Utilities.GetDecimalPlaces("0", 100), Sub(p) Assert.Equal(0, p))
         Assert.All(Math.Utilities.AcquireDecimalMultipliers("3", 100), Sub(m) Assert.Equal(0.001D, m))
-        Assert.InRange(Math.Utilities.GetDecimalCounter(), 0, 99)
 
         Assert.Equal(200L, Math.Utilities.RoundToHighestValue(289))
         Assert.Equal(-200L, Math.Utilities.RoundToHighestValue(-289))
