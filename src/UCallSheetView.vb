@@ -73,10 +73,13 @@ Public Class UCallSheetView
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property ZoomSetting() As Integer
+    Protected Overrides Property ZoomSetting() As Integer
         Get
             Return FormWorkspace.AppSettings.ZoomCallSheet
         End Get
+        Set(ByVal Value As Integer)
+            FormWorkspace.AppSettings.ZoomCallSheet = Value
+        End Set
     End Property
 
 #End Region

@@ -79,10 +79,13 @@ Public Class UCardSheetView
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property ZoomSetting() As Integer
+    Protected Overrides Property ZoomSetting() As Integer
         Get
             Return FormWorkspace.AppSettings.ZoomCardSheet
         End Get
+        Set(ByVal Value As Integer)
+            FormWorkspace.AppSettings.ZoomCardSheet = Value
+        End Set
     End Property
 
 #End Region

@@ -36,6 +36,7 @@ Public MustInherit Class USheetView
     Private _toolStripOptions As New ToolStrip
     Private WithEvents _toolStripButtonCollapseAll As New ToolStripButton("Collapse All")
     Private WithEvents _toolStripButtonExpandAll As New ToolStripButton("Expand All")
+    Private WithEvents _toolStripComboBoxZoom As New ToolStripComboBox
     Private WithEvents _checkBoxSaveOptions As New CheckBox
     Private WithEvents _propertyGrid As New MyPropertyGridCollection
     Private _panelPages As New Panel
@@ -65,7 +66,7 @@ Public MustInherit Class USheetView
     ''' <summary>
     ''' The zoom of the pages on the screen, an integer percentage.
     ''' </summary>
-    Protected MustOverride ReadOnly Property ZoomSetting() As Integer
+    Protected MustOverride Property ZoomSetting() As Integer
 
     Protected MustOverride ReadOnly Property PageSettings() As MyPageSettings
 
@@ -111,6 +112,11 @@ Public MustInherit Class USheetView
         _toolStripOptions.GripStyle = ToolStripGripStyle.Hidden
         _toolStripOptions.Items.Add(_toolStripButtonCollapseAll)
         _toolStripOptions.Items.Add(_toolStripButtonExpandAll)
+        _toolStripComboBoxZoom.DropDownStyle = ComboBoxStyle.DropDownList
+        _toolStripComboBoxZoom.Width = 60
+        _toolStripComboBoxZoom.Items.AddRange(New Object() {"50%", "70%", "100%", "150%"})
+        _toolStripComboBoxZoom.SelectedItem = ZoomSetting & "%"
+        _toolStripOptions.Items.Add(_toolStripComboBoxZoom)
         _checkBoxSaveOptions.Text = "Save options on close"
         _checkBoxSaveOptions.AutoSize = True
         _checkBoxSaveOptions.Dock = DockStyle.Bottom
@@ -172,6 +178,13 @@ Public MustInherit Class USheetView
         _pictureBoxPages.Size = New Size(CInt(paper.Width * zoom) + 2 * PageGap, _
             PageCount * (CInt(paper.Height * zoom) + PageGap) + PageGap)
         _pictureBoxPages.Invalidate()
+    End Sub
+
+    Private Sub ToolStripComboBoxZoom_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _toolStripComboBoxZoom.SelectedIndexChanged
+        If Not _isLoading Then
+            ZoomSetting = CInt(Val(_toolStripComboBoxZoom.SelectedItem))
+            ShowPages()
+        End If
     End Sub
 
     Private Function GetZoom() As Single

@@ -180,6 +180,29 @@ Public Class CallSheetPrintTests
     End Sub
 
     ''' <summary>
+    ''' Choosing 100% in a sheet view's tool strip draws its pages wider than at 70% and writes the
+    ''' view's zoom setting.
+    ''' </summary>
+    <Fact>
+    Public Sub ZoomChoiceRedrawsThePagesAndWritesTheSetting()
+        Using dataView As UDataView = NewDataView("Antonyms", "vocab"), cardView As New UCardSheetView(dataView), callView As New UCallSheetView(dataView)
+            For Each view As USheetView In New USheetView() {cardView, callView}
+                view.RefreshView()
+                ' The pages panel holds the pages, and the options panel the tool strip.
+                Dim children As Control() = view.Controls.OfType(Of Panel)().SelectMany(Function(p) p.Controls.Cast(Of Control)()).ToArray()
+                Dim pages As PictureBox = children.OfType(Of PictureBox)().Single()
+                Dim zoom As ToolStripComboBox = children.OfType(Of ToolStrip)().Single().Items.OfType(Of ToolStripComboBox)().Single()
+                zoom.SelectedItem = "70%"
+                Dim width As Integer = pages.Width
+                zoom.SelectedItem = "100%"
+                Assert.True(pages.Width > width)
+            Next
+            Assert.Equal(100, Workspace.AppSettings.ZoomCardSheet)
+            Assert.Equal(100, Workspace.AppSettings.ZoomCallSheet)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Mono's page settings and print controllers need an installed printer, such as the PDF
     ''' printer that the README adds.
     ''' </summary>
