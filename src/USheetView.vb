@@ -39,7 +39,7 @@ Public MustInherit Class USheetView
     Private WithEvents _toolStripComboBoxZoom As New ToolStripComboBox
     Private WithEvents _checkBoxSaveOptions As New CheckBox
     Private WithEvents _propertyGrid As New MyPropertyGridCollection
-    Private _panelPages As New Panel
+    Private WithEvents _panelPages As New Panel
     Private WithEvents _pictureBoxPages As New PictureBox
 
     Protected ReadOnly Property DataView() As UDataView
@@ -185,6 +185,13 @@ Public MustInherit Class USheetView
             ZoomSetting = CInt(Val(_toolStripComboBoxZoom.SelectedItem))
             ShowPages()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' A click on the pages gives them the focus, so the mouse wheel scrolls them.
+    ''' </summary>
+    Private Sub PanelPages_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _panelPages.MouseDown, _pictureBoxPages.MouseDown
+        _panelPages.Focus()
     End Sub
 
     Private Function GetZoom() As Single
