@@ -173,8 +173,9 @@ Public Class UGameDoc
     ''' </summary>
     Public Sub CommitDataView()
         Dim grid As DataGridView = _dataView.DataGridView1
+        ' Mono keeps the editing control once the edit is over, even with no current cell.
         Dim edited As Boolean = grid.IsCurrentCellDirty OrElse _
-            (grid.EditingControl IsNot Nothing AndAlso grid.EditingControl.Text <> CStr(grid.CurrentCell.Value))
+            (grid.IsCurrentCellInEditMode AndAlso grid.EditingControl.Text <> CStr(grid.CurrentCell.Value))
         Dim modified As Boolean = Me.Modified
         Dim cardSheetMustRedraw As Boolean = _dataView.CardSheetMustRedraw
         Dim callSheetMustRedraw As Boolean = _dataView.CallSheetMustRedraw
