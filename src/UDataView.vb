@@ -999,15 +999,27 @@ Public Class UDataView
     End Sub
 
     Private Sub DataGridView1_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DataGridView1.UserAddedRow
+        ' Mono raises no RowsAdded for the new placeholder, but raises this when the placeholder is
+        ' entered and again when the row typed into it is committed: that row, above e.Row, is the
+        ' one not yet given an Active value. The placeholder rebuilt when first shown lost its defaults.
+        If e.Row.Index > 0 AndAlso DataGridView1.Rows(e.Row.Index - 1).Cells(1).Value Is Nothing Then
+            DataGridView1_RowsAdded(sender, New DataGridViewRowsAddedEventArgs(e.Row.Index, 1))
+        Else
+            e.Row.Cells(0).Value = e.Row.Index + 1
+            e.Row.Cells(3).Value = My.Resources.Image16
+            e.Row.Cells(5).Value = "Any"
+        End If
         If GlobalVariables.MyGlobalVariables.Limited Then
             ' After the user commits a row, a fresh placeholder follows it. So 26 rows is 25 items
-            ' plus the placeholder, and no more rows may be added.
-            If DataGridView1.RowCount >= 26 Then Me.DataGridView1.AllowUserToAddRows = False
+            ' plus the placeholder, and no more rows may be added. Mono is still committing the
+            ' row, so the placeholder goes once it is done.
+            If DataGridView1.RowCount >= 26 Then Me.BeginInvoke(New MethodInvoker(Sub() Me.DataGridView1.AllowUserToAddRows = False))
         End If
     End Sub
 
     Private Sub DataGridView1_RowsRemoved(sender As Object, e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
-        If Me.m_blockControlEvents Then Exit Sub
+        ' Mono drops the placeholder, the last row, and makes it again when first shown: no item goes.
+        If Me.m_blockControlEvents OrElse (DataGridView1.AllowUserToAddRows AndAlso e.RowIndex = DataGridView1.Rows.Count) Then Exit Sub
 
         Me.DataChanged()
         Me.UpdateIndexing()

@@ -106,6 +106,33 @@ Public Class DataViewTests
     End Sub
 
     ''' <summary>
+    ''' Rows typed into the new-item row and committed with Tab become active, numbered and counted
+    ''' items in column "Any"; in the Limited edition the 25th stays and the new-item row goes.
+    ''' </summary>
+    <Fact>
+    Public Sub TypedRowsBecomeItemsUpToTheLimit()
+        Using view As UDataView = NewDataView(Enumerable.Range(1, 23).Select(Function(i) "w" & i).ToArray())
+            Using host As Form = ShowInForm(view)
+                Dim grid As DataGridView = view.DataGridView1
+                For Each answer As String In {"big", "small"}
+                    EditCell(view, grid.NewRowIndex, 2).Text = answer
+                    GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {Keys.Tab})
+                    Application.DoEvents()
+                Next
+                For row As Integer = 23 To 24
+                    Assert.True(CBool(grid.Rows(row).Cells(1).Value))
+                    Assert.Equal(row + 1, CInt(grid.Rows(row).Cells(0).Value))
+                    Assert.Equal("Any", CStr(grid.Rows(row).Cells(5).Value))
+                Next
+                Assert.Equal("small", CStr(grid.Rows(24).Cells(2).Value))
+                Assert.False(grid.AllowUserToAddRows)
+                Assert.Equal("Total Items:  25", view.ToolStripLabelTotalItems.Text)
+                Assert.Equal("Active Items:  25", view.ToolStripLabelActiveItems.Text)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A full Limited grid has no placeholder row, and every command still counts its last row.
     ''' </summary>
     <Fact>

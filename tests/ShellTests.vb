@@ -10,9 +10,9 @@ Public Class ShellTests
     Inherits TestEnvironment
 
     ''' <summary>
-    ''' A saved math game opens with the same items, active flags and generator options (not those
-    ''' saved in the application data folder), becomes the first recent game, and closing it saves
-    ''' the generator's options.
+    ''' A saved math game of fewer than 25 items opens with the same items, active flags and counts
+    ''' and generator options (not those saved in the application data folder), becomes the first
+    ''' recent game, and closing it saves the generator's options.
     ''' </summary>
     <Fact>
     Public Sub SavedGameOpensWithItemsFlagsAndOptions()
@@ -21,6 +21,8 @@ Public Class ShellTests
         Dim flags As New List(Of Boolean)
         Using saved As New UGameDoc("Basic Addition", "math", 25)
             CType(saved.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh = 5
+            CType(saved.DataView.GameGenerator, AdditionGame).NumberOfQuestions = 10
+            saved.DataView.GameData = saved.DataView.GameGenerator.AcquireData(25)
             saved.DataView.GameData(0).Answer = "changed"
             saved.DataView.GameData(1).Active = False
             saved.DataView.ShowData()
@@ -38,6 +40,8 @@ Public Class ShellTests
         Assert.Equal(filePath, opened.FilePath)
         Assert.False(opened.Modified)
         Assert.Equal(5L, CType(opened.DataView.GameGenerator, AdditionGame).Addend1.RangeHigh)
+        Assert.Equal("Total Items:  10", opened.DataView.ToolStripLabelTotalItems.Text)
+        Assert.Equal("Active Items:  9", opened.DataView.ToolStripLabelActiveItems.Text)
         opened.CommitDataView()
         Assert.Equal(answers.Count, opened.DataView.GameData.Count)
         For index As Integer = 0 To answers.Count - 1
