@@ -345,8 +345,7 @@ Public Class FormWorkspace
         TabControlDocuments.TabPages.Add(tabPage)
         GameDocuments.Add(gameDoc)
         TabControlDocuments.SelectedTab = tabPage
-        ' Mono's grid rebuilds its new-item row when first shown, which the data view reports as
-        ' a change; the game is unchanged until the user edits it.
+        ' The game is unchanged until the user edits it, whatever showing its grid does.
         gameDoc.CreateControl()
         gameDoc.Modified = False
         UpdateGameCommands()
