@@ -7,6 +7,7 @@ Imports System.Xml.XPath
 ''' the program reaches the settings and the open games through FormWorkspace.
 ''' </summary>
 Public Class FormWorkspace
+    Implements IMessageFilter
 
 #Region "Members"
 
@@ -91,6 +92,7 @@ Public Class FormWorkspace
         End If
 
         ShowStartPage()
+        Application.AddMessageFilter(Me)
         SetSaveReminderInterval(AppSettings.SaveReminder)
         UpdateGameCommands()
     End Sub
@@ -459,6 +461,16 @@ Public Class FormWorkspace
         ' Leaving a game's tab commits its data view as leaving the data view for a sheet does.
         If ActiveGameDocument IsNot Nothing AndAlso ActiveGameDocument.ViewIndex = 0 Then ActiveGameDocument.CommitDataView()
     End Sub
+
+    ''' <summary>
+    ''' A press on the tabs commits the game's data view first, as Deselecting does: Mono's tab
+    ''' control takes the focus on the press, which commits the grid, before it changes tab.
+    ''' </summary>
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        Const WM_LBUTTONDOWN As Integer = &H201
+        If m.Msg = WM_LBUTTONDOWN AndAlso m.HWnd = TabControlDocuments.Handle Then TabControlDocuments_Deselecting(Me, Nothing)
+        Return False
+    End Function
 
     Private Sub NewToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         NewGame()

@@ -96,8 +96,8 @@ Public Class ShellTests
     End Sub
 
     ''' <summary>
-    ''' Leaving a game's tab for the start page commits its grid, but marks the game as changed only
-    ''' when a cell was edited.
+    ''' Leaving a game's tab for the start page, by a press on the tabs or from the code, commits its
+    ''' grid, but marks the game as changed only when a cell was edited.
     ''' </summary>
     <Fact>
     Public Sub TabSwitchMarksOnlyAnEditedGameAsChanged()
@@ -115,6 +115,10 @@ Public Class ShellTests
             Dim grid As DataGridView = opened.DataView.DataGridView1
             grid.Focus()
             Application.DoEvents()
+            ' A press on the tabs: the main window sees it first, then Mono's tab control takes the focus.
+            Dim press As Message = Message.Create(tabs.Handle, &H201, IntPtr.Zero, IntPtr.Zero)
+            Application.FilterMessage(press)
+            tabs.Focus()
             tabs.SelectedTab = Workspace.TabPageStart
             tabs.SelectedTab = gameTab
             Assert.False(opened.Modified)
