@@ -229,7 +229,9 @@ Public Class CardTableCell
                 ' After a height fit the image can still be too wide, so it is scaled again to the
                 ' width.
                 If Me.Picture.Width > (Me.Width - vPadding) Then
-                    Me.Picture = ImageUtilities.ScaleImageToWidth(Me.Picture, Me.Width - vPadding)
+                    Dim heightScaled As Image = Me.Picture
+                    Me.Picture = ImageUtilities.ScaleImageToWidth(heightScaled, Me.Width - vPadding)
+                    heightScaled.Dispose()
                 End If
             Else 'if not resized to height, was image too wide for column?  If yes, scale to width of column
                 If picture.Width > (Me.Width - vPadding) Then
@@ -335,12 +337,14 @@ Public Class CardTableCell
                     If Me.AutoFontSize = True Then
                         ' Fitting is measured with the unzoomed font against Width - 8, so the
                         ' chosen size does not depend on zoom. Each pass drops 0.75 point, for
-                        ' example 12 to 11.25 to 10.5, and never goes below 1.
-                        Do While StringUtilities.GetBufferedStringWidth(myString, drawingFont) > (Me.Width - 8)
+                        ' example 12 to 11.25 to 10.5, and stops at 1 even if the text is still
+                        ' too wide.
+                        Do While myFontSize > 1 AndAlso StringUtilities.GetBufferedStringWidth(myString, drawingFont) > (Me.Width - 8)
                             myFontSize = myFontSize - 0.75
                             If myFontSize < 1 Then
                                 myFontSize = 1
                             End If
+                            If drawingFont IsNot Me.MyFont Then drawingFont.Dispose()
                             drawingFont = New Font(Me.MyFont.Name, myFontSize, Me.MyFont.Style)
                         Loop
                     End If
@@ -355,6 +359,10 @@ Public Class CardTableCell
                     myBrush = New SolidBrush(Me.FontColor)
 
                     myGraphics.DrawString(myString, drawFont, myBrush, cellRectangle, style)
+                    myBrush.Dispose()
+                    style.Dispose()
+                    drawFont.Dispose()
+                    If drawingFont IsNot Me.MyFont Then drawingFont.Dispose()
 
                 End If
             End If
@@ -600,6 +608,7 @@ Public Class CardTableCell
         'Dispose of the clock hand pens
         myMinuteCap.Dispose()
         myHourCap.Dispose()
+        If displayedPicture IsNot Nothing Then displayedPicture.Dispose()
     End Sub
 #End Region
 
@@ -642,13 +651,14 @@ Public Class CardTableCell
         drawingFont = Me.MyFont
         ' The first check measures MyFont itself. Only if AM/PM is wider than a quarter of the
         ' clock's diameter does the size restart at 20 and drop by 0.75 per pass. A 70-unit clock
-        ' allows 17.5 units.
+        ' allows 17.5 units. The size stops at 1 even if AM/PM is still too wide.
         myFontSize = 20
-        Do While StringUtilities.GetBufferedStringWidth(amPM, drawingFont) > (myDiameter / 4)
+        Do While myFontSize > 1 AndAlso StringUtilities.GetBufferedStringWidth(amPM, drawingFont) > (myDiameter / 4)
             myFontSize = myFontSize - 0.75
             If myFontSize < 1 Then
                 myFontSize = 1
             End If
+            If drawingFont IsNot Me.MyFont Then drawingFont.Dispose()
             drawingFont = New Font(Me.MyFont.Name, myFontSize, Me.MyFont.Style)
         Loop
 
@@ -673,6 +683,9 @@ Public Class CardTableCell
 
         solidBrush.Dispose()
         drawFont.Dispose()
+        scaledFont.Dispose()
+        style.Dispose()
+        If drawingFont IsNot Me.MyFont Then drawingFont.Dispose()
     End Sub
 
 #End Region

@@ -214,6 +214,21 @@ Public Class CardSheetTests
     End Sub
 
     ''' <summary>
+    ''' A cell finishes drawing when its auto-sized text, or the AM/PM of its clock, is too wide
+    ''' for it even at the smallest font size.
+    ''' </summary>
+    <Fact>
+    Public Sub CellsTooSmallForTheirTextStillDraw()
+        Dim longText As New CardTableCell(0, 0, 60, 40, 0, 1, New CardItemProperties) With {.Answer = New String("w"c, 300), .VisibleElement = VisibleElementEnumeration.Answers}
+        Dim clock As New CardTableCell(0, 0, 16, 16, 0, 1, New CardItemProperties) With {.Tag = "<clock>3|15|1|1</clock>", .VisibleElement = VisibleElementEnumeration.Answers}
+        For Each cell As CardTableCell In {longText, clock}
+            Using page As New Bitmap(100, 100), g As Graphics = Graphics.FromImage(page), format As New StringFormat
+                Assert.True(Threading.Tasks.Task.Run(Sub() cell.Draw(g, 1, 0, 0, format)).Wait(10000))
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Counts the banner's lime green in a page drawn at full size.
     ''' </summary>
     Private Shared Function BannerPixels(ByVal canPrintForLimited As Boolean, ByVal drawToPrinter As Boolean) As Integer
