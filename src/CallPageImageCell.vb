@@ -51,7 +51,9 @@ Public Class CallPageImageCell
         ' constrain the width
         If resize Then
             If Me.Picture.Width > Me.Width - pad Then
-                Me.Picture = ImageUtilities.ScaleImageToWidth(Me.Picture, Me.Width - pad)
+                Dim heightScaled As Image = Me.Picture
+                Me.Picture = ImageUtilities.ScaleImageToWidth(heightScaled, Me.Width - pad)
+                heightScaled.Dispose()
             End If
         ElseIf picture.Width > Me.Width - pad Then
             Me.Picture = ImageUtilities.ScaleImageToWidth(picture, Me.Width - pad)

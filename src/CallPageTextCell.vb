@@ -108,6 +108,7 @@ Public Class CallPageTextCell
         ' Alignment and LineAlignment are then ignored.
         If System.Text.RegularExpressions.Regex.IsMatch(Me.Text, "\<f\>") Then
             DrawFractions(myGraphics, zoom, leftOffset, topOffset, formatClone, Me.Text)
+            formatClone.Dispose()
             Return
         End If
 
@@ -129,6 +130,9 @@ Public Class CallPageTextCell
         ' draw the text
         Dim brush As New SolidBrush(Me.ForeColor)
         myGraphics.DrawString(Me.Text, scaledFont, brush, rectangle, formatClone)
+        brush.Dispose()
+        scaledFont.Dispose()
+        formatClone.Dispose()
     End Sub
 
     Private Sub DrawFractions(ByVal myGraphics As Graphics, ByVal zoom As Single, ByVal leftOffset As Integer, ByVal topOffset As Integer, ByVal objStringFormat As StringFormat, ByVal text As String)

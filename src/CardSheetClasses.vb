@@ -428,7 +428,8 @@ Public Class CardPage
     ByVal leftOffset As Integer, ByVal topOffset As Integer, _
     ByVal drawToPrinter As Boolean)
         Dim blnDrawCardBorder As Boolean
-        Dim objStringFormat As New StringFormat
+        ' GenericDefault below is GDI+'s shared format, which is not the page's to dispose.
+        Dim objStringFormat As StringFormat
         objGraphics.Clear(Color.White)
         If drawToPrinter Then
             objStringFormat = StringFormat.GenericDefault

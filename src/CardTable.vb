@@ -291,9 +291,11 @@ Public Class CardTable
         ' The fill and border cover only the grid area from GridTop, not the header.
         myGraphics.FillRectangle(solidBrush, myLeft, myTop, myWidth, myHeight)
         myGraphics.DrawRectangle(pen, myLeft, myTop, myWidth, myHeight)
+        solidBrush.Dispose()
 
         'redefines the pen
         penWidth = Me.LinesWidth * zoom
+        pen.Dispose()
         pen = New Pen(Me.LinesColor, penWidth)
 
         'draws the horizontal row boundaries
@@ -323,6 +325,7 @@ Public Class CardTable
             myBottom = (Me.GridTop + Me.GridHeight) * zoom - topOffset
             myGraphics.DrawLine(pen, myLeft, myTop, myRight, myBottom)
         Next
+        pen.Dispose()
 
         'draws the header
         If Not Me.Header Is Nothing Then

@@ -101,7 +101,7 @@ Public Class CardTableColumn
         If Not Me.disposedValue Then
             If disposing Then
                 ' Dispose managed resources.
-
+                _cells.Dispose()
             End If
             ' Add code here to release the unmanaged resources shared
             ' by all instances of this class.

@@ -171,6 +171,9 @@ Public Class CardTableHeader
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
         myGraphics.DrawString(Me.HeaderText, fnt, brush, rect, sf)
+        brush.Dispose()
+        sf.Dispose()
+        fnt.Dispose()
 
 
     End Sub
