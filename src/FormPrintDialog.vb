@@ -87,6 +87,7 @@ Public Class FormPrintDialog
         MyCardSheetPrinterSettings.DefaultPageSettings.Landscape = cardSheetPrintDocument.DefaultPageSettings.Landscape
         MyCardSheetPrinterSettings.DefaultPageSettings.PaperSize = cardSheetPrintDocument.DefaultPageSettings.PaperSize
         MyCardSheetPrinterSettings.DefaultPageSettings.PaperSource = cardSheetPrintDocument.DefaultPageSettings.PaperSource
+        KeepPageSettings(MyCardSheetPrinterSettings, cardSheetPrintDocument.DefaultPageSettings)
 
         ' Must run after the settings are set, since loading preselects the printer whose name
         ' matches them.
@@ -96,9 +97,26 @@ Public Class FormPrintDialog
         MyCallSheetPrinterSettings.DefaultPageSettings.Landscape = callSheetPrintDocument.DefaultPageSettings.Landscape
         MyCallSheetPrinterSettings.DefaultPageSettings.PaperSize = callSheetPrintDocument.DefaultPageSettings.PaperSize
         MyCallSheetPrinterSettings.DefaultPageSettings.PaperSource = callSheetPrintDocument.DefaultPageSettings.PaperSource
+        KeepPageSettings(MyCallSheetPrinterSettings, callSheetPrintDocument.DefaultPageSettings)
 
         LoadCallSheetPrinters()
 
+    End Sub
+
+    ''' <summary>
+    ''' Puts the page settings into the printer settings' devmode, from which .NET makes a new
+    ''' DefaultPageSettings on each read, so that assignments to it are lost there.
+    ''' </summary>
+    Private Shared Sub KeepPageSettings(ByVal settings As Printing.PrinterSettings, ByVal pageSettings As Printing.PageSettings)
+        Try
+            Dim hdevmode As IntPtr = settings.GetHdevmode(pageSettings)
+            settings.SetHdevmode(hdevmode)
+            NativeMethods.GlobalFree(hdevmode)
+        Catch ex As NotImplementedException
+            ' Raised by Mono, which keeps one DefaultPageSettings and so the assignments to it.
+        Catch ex As Printing.InvalidPrinterException
+            ' No printer is installed to hold them.
+        End Try
     End Sub
 
     Private Sub LoadCardSheetPrinters()
