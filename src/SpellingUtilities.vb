@@ -280,6 +280,8 @@ Module SpellingUtilities
                 FullPath = Application.StartupPath + "\Dictionaries\dutch.dict"
             Case "Portuguese"
                 FullPath = Application.StartupPath + "\Dictionaries\portuguese.dict"
+            Case "Danish"
+                FullPath = Application.StartupPath + "\Dictionaries\danish.dict"
             Case Else
                 ' Go with Defaults in all other cases.
                 FullPath = Application.StartupPath + "\Dictionaries\us-english.dict"
@@ -313,6 +315,8 @@ Module SpellingUtilities
                 LanguageT = LanguageType.Dutch
             Case "Portuguese"
                 LanguageT = LanguageType.Portuguese
+            Case "Danish"
+                LanguageT = LanguageType.Danish
             Case Else
                 LanguageT = LanguageType.English
         End Select

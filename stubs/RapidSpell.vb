@@ -17,6 +17,7 @@ Namespace Keyoti.RapidSpell
         Italian
         Dutch
         Portuguese
+        Danish
     End Enum
 
     Public Enum SuggestionsMethodType

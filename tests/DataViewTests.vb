@@ -335,11 +335,13 @@ Public Class DataViewTests
     End Sub
 
     ''' <summary>
-    ''' The build puts the word lists in Dictionaries; the chosen one decides which words are bad.
+    ''' The build puts the word lists in Dictionaries; the chosen one decides which words are bad,
+    ''' a Danish one too once its file is there.
     ''' </summary>
     <Fact>
     Public Sub DictionaryFromSettingsDecidesBadWords()
         Dim settings As ApplicationSettings = Workspace.AppSettings
+        Dim danish As String = Path.Combine(Application.StartupPath, "Dictionaries", "danish.dict")
         Assert.Equal({"English (U.K.)", "English (U.S.)"}, SpellingUtilities.GetAvailableSpellCheckDictionaries().Cast(Of String)())
         Try
             settings.SpellingDictionaryName = "English (U.K.)"
@@ -351,9 +353,16 @@ Public Class DataViewTests
             Assert.False(SpellingUtilities.PreSpellCheck("THE COLOR OF PARIS, 1920's"))
             Assert.False(SpellingUtilities.PreSpellCheck(" "))
 
+            File.WriteAllLines(danish, {"hej", "verden"})
+            settings.SpellingDictionaryName = "Danish"
+            Assert.True(SpellingUtilities.LoadSpellCheckDictionary())
+            Assert.False(SpellingUtilities.PreSpellCheck("hej verden"))
+            Assert.Equal(LanguageType.Danish, SpellingUtilities.PreviewSpellChecker.LanguageParser)
+
             settings.SpellingDictionaryName = "Klingon"
             Assert.False(SpellingUtilities.LoadSpellCheckDictionary())
         Finally
+            File.Delete(danish)
             settings.SpellingDictionaryName = "English (U.S.)"
             SpellingUtilities.LoadSpellCheckDictionary()
         End Try
