@@ -483,8 +483,9 @@ Public Class ApplicationSettings
 
         ' The file name is fixed here and again in ReadProperties, so both must change
         ' together.
-        Dim path As String = AcquireApplicationDataPath() & "\appsettings.xml"
+        Dim path As String = AcquireApplicationDataPath()
         If path = String.Empty Then Exit Sub
+        path &= "\appsettings.xml"
 
         ' When the file cannot be opened for writing, the method returns without writing
         ' anything and tells the caller nothing.
@@ -524,6 +525,7 @@ Public Class ApplicationSettings
         writer = AppWindowLocationSize.WriteProperties(writer, "AppWindowLocationSize")
         writer = PictureEditorLocationSize.WriteProperties(writer, "PictureEditorLocationSize")
         writer = HelpWindowLocationSize.WriteProperties(writer, "HelpWindowLocationSize")
+        writer = SpellCheckerLocation.WriteProperties(writer, "SpellCheckerLocation")
 
         writer = SearchDialog.WriteProperties(writer, "SearchDialog")
 
@@ -548,8 +550,9 @@ Public Class ApplicationSettings
 
     Public Sub ReadProperties()
 
-        Dim path As String = AcquireApplicationDataPath() & "\appsettings.xml"
+        Dim path As String = AcquireApplicationDataPath()
         If path = String.Empty Then Exit Sub
+        path &= "\appsettings.xml"
         ' With no file, for example on first run, the method returns and every field keeps its
         ' initializer value.
         If Not File.Exists(path) Then Exit Sub
@@ -580,6 +583,7 @@ Public Class ApplicationSettings
         AppWindowLocationSize.ReadProperties(iterator, "AppWindowLocationSize")
         PictureEditorLocationSize.ReadProperties(iterator, "PictureEditorLocationSize")
         HelpWindowLocationSize.ReadProperties(iterator, "HelpWindowLocationSize")
+        SpellCheckerLocation.ReadProperties(iterator, "SpellCheckerLocation")
 
         SearchDialog.ReadProperties(iterator, "SearchDialog")
 

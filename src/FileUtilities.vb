@@ -47,7 +47,9 @@ Module FileUtilities
         Dim testsFolder As String = FormWorkspace.AppSettings.TestsFolder
 
         If testsFolder = String.Empty Then
-            testsFolder = AcquireValriTecDocumentsPath() + "\Bingo Games"
+            testsFolder = AcquireValriTecDocumentsPath()
+            If testsFolder = String.Empty Then Return String.Empty
+            testsFolder = testsFolder + "\Bingo Games"
         End If
 
         ' This also applies to a configured folder, so a configured path that no longer exists is

@@ -176,6 +176,7 @@ Public Class FormPreferences
             DefaultDataGridFont = dlg.MyFont
             TextBoxDefaultDataGridFont.Text = DefaultDataGridFont.Name & ", " & DefaultDataGridFont.Size
         End If
+        dlg.Dispose()
     End Sub
 #End Region
 

@@ -277,7 +277,7 @@ Public Class UDataView
                 Select Case gameName
                     Case "Telling Time"
                         GameGenerator = New TellingTimeGame
-                        GameGenerator.Name = "Tellling Time"
+                        GameGenerator.Name = "Telling Time"
 
                         GameGenerator.CanPrintForLimited = False
                     Case "Roman Numerals"
@@ -792,11 +792,13 @@ Public Class UDataView
 
     Private Sub InsertSymbol()
         If Me.CurrentCellAYTTextBox.Focused Then
-            Dim form As New FSymbols
-            form.ShowDialog(Me)
-            ' The symbol is inserted through the clipboard, replacing whatever was on it.
-            Clipboard.SetDataObject(form.Symbols)
-            Me.CurrentCellAYTTextBox.Paste()
+            Using form As New FSymbols
+                ' The symbol is inserted through the clipboard, replacing whatever was on it.
+                If form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Clipboard.SetDataObject(form.Symbols)
+                    Me.CurrentCellAYTTextBox.Paste()
+                End If
+            End Using
         End If
     End Sub
 
