@@ -286,6 +286,9 @@ Public Class AdvancedSubtractionGame
                     Do
                         firstNumber.GeneratedValue = Math.Utilities.GetRandomLong(minuendRangeLow, minuendRangeHigh, minuendDistribution, minuendRangeValues)
                         secondNumber.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendRangeLow, subtrahendRangeHigh, subtrahendDistribution, subtrahendRangeValues)
+                        ' The values are checked as they will show, rounded where rounding is chosen.
+                        If Minuend.Round Then firstNumber.GeneratedValue = Math.Utilities.RoundToHighestValue(firstNumber.GeneratedValue)
+                        If Subtrahend.Round Then secondNumber.GeneratedValue = Math.Utilities.RoundToHighestValue(secondNumber.GeneratedValue)
                         If firstNumber.GeneratedValue - secondNumber.GeneratedValue < 0 Then
                             ' On the 100th failed draw the minuend is set equal to the subtrahend,
                             ' giving a difference of zero; innerCounter then reaches 101 and the

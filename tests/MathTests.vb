@@ -181,12 +181,13 @@ Public Class MathTests
 
     ''' <summary>
     ''' Without negative differences no answer is below zero, even with many decimal-place
-    ''' choices (slip S4); ranges beyond the Integer limit are drawn (slip S6).
+    ''' choices (slip S4) or a rounded minuend; ranges beyond the Integer limit are drawn (slip S6).
     ''' </summary>
     <Fact>
     Public Sub AdvancedSubtractionGameKeepsDifferencesPositive()
         Dim game As New AdvancedSubtractionGame With {.Decimals = "0|1|2|3|4", .NumberOfQuestions = 100}
         For pass As Integer = 1 To 10
+            game.Minuend.Round = (pass Mod 2 = 0)
             For Each item As GameDataItem In Acquire(game, 100)
                 Dim values As Decimal() = Operands(item.Clue)
                 Assert.Equal(values(0) - values(1), Parse(item.Answer))
@@ -194,7 +195,7 @@ Public Class MathTests
             Next
         Next
 
-        game.Decimals = "0"
+        game.Decimals = "0" : game.Minuend.Round = False
         game.Minuend.RangeLow = 5000000000L : game.Minuend.RangeHigh = 6000000000L
         For Each item As GameDataItem In Acquire(game, 100)
             Assert.InRange(Operands(item.Clue)(0), 5000000000D, 6000000000D)
