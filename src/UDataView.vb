@@ -193,6 +193,10 @@ Public Class UDataView
     ''' Keeps Bar1_Resize from saving a width while LoadDocking applies the stored one.
     ''' </summary>
     Private m_isLoading As Boolean = True
+    ''' <summary>
+    ''' The items of GameData that the grid's rows stand for; the Limited edition keeps those after them.
+    ''' </summary>
+    Private m_shownItems As Integer
 
     Private Sub UDesignView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
@@ -382,6 +386,7 @@ Public Class UDataView
                 ' during the fill, so RowCount counts data rows only and 25 is the cap itself.
                 If GlobalVariables.MyGlobalVariables.Limited AndAlso Me.DataGridView1.RowCount >= 25 Then Exit For
             Next dataIndex
+            m_shownItems = Me.DataGridView1.RowCount
 
             Me.DataGridView1.ResumeLayout()
 
@@ -464,17 +469,22 @@ Public Class UDataView
                     gameDataItem.Picture = ImageUtilities.CopyImage(row.Cells(3).Value)
                     gameDataItem.SelectedColumn = row.Cells(5).FormattedValue
                     gameDataItem.Tag = row.Cells(6).Value
-                    ' In the limited edition, items are replaced by position and extra rows are
-                    ' appended to the existing collection. Items beyond the last grid row stay in
-                    ' it. The other branch builds a fresh collection instead.
-                    If GameData.Count - 1 >= count Then
+                    ' In the limited edition, the items the rows stand for are replaced by
+                    ' position and extra rows are inserted after them. Items beyond those stay in
+                    ' the collection. The other branch builds a fresh collection instead.
+                    If count < m_shownItems Then
                         GameData.Item(count) = gameDataItem
                     Else
-                        GameData.Add(gameDataItem)
+                        GameData.Insert(count, gameDataItem)
                     End If
                     count += 1
                 End If
             Next row
+            ' The items of deleted rows go.
+            For removed As Integer = count To m_shownItems - 1
+                GameData.RemoveAt(count)
+            Next
+            m_shownItems = count
         Else
             For Each row As DataGridViewRow In DataGridView1.Rows
                 If Not row.IsNewRow Then

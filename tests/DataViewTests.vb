@@ -102,6 +102,14 @@ Public Class DataViewTests
             Assert.Equal({"cat", "", "", "hen"}, Answers(view))
             Assert.Equal({1, 2, 3, 4}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
             Assert.Equal("Total Items:  4", view.ToolStripLabelTotalItems.Text)
+
+            ' A deleted row's item leaves the game too, once it has been saved with the row.
+            view.UpdateGameData()
+            grid.ClearSelection()
+            grid.Rows(0).Selected = True
+            view.CommandDeleteRow.Execute()
+            view.UpdateGameData()
+            Assert.Equal({"", "", "hen"}, view.GameData.Select(Function(item) If(item.Answer, "")).ToArray())
         End Using
     End Sub
 
