@@ -194,7 +194,8 @@ Public Class UDataView
     ''' </summary>
     Private m_isLoading As Boolean = True
     ''' <summary>
-    ''' The items of GameData that the grid's rows stand for; the Limited edition keeps those after them.
+    ''' How many items of GameData the grid's rows stand for; the Limited edition keeps the items
+    ''' after them.
     ''' </summary>
     Private m_shownItems As Integer
 
