@@ -56,7 +56,7 @@ Public Class MathTests
 
     ''' <summary>
     ''' Sums are right and each addend stays in its own range; with limits on, the sums stay in
-    ''' the limits and addend 2 keeps its own Balanced distribution (slip S1).
+    ''' the limits and addend 2 keeps its own Balanced distribution.
     ''' </summary>
     <Fact>
     Public Sub AdditionGameAddsWithinRangesAndLimits()
@@ -88,7 +88,7 @@ Public Class MathTests
 
     ''' <summary>
     ''' Differences are never negative, and with limits on they stay in the limits while the
-    ''' subtrahend stays in its range (slip S5).
+    ''' subtrahend stays in its range.
     ''' </summary>
     <Fact>
     Public Sub SubtractionGameSubtractsWithinLimits()
@@ -181,7 +181,7 @@ Public Class MathTests
 
     ''' <summary>
     ''' Without negative differences no answer is below zero, even with many decimal-place
-    ''' choices (slip S4) or a rounded minuend; ranges beyond the Integer limit are drawn (slip S6).
+    ''' choices or a rounded minuend; ranges beyond the Integer limit are drawn.
     ''' </summary>
     <Fact>
     Public Sub AdvancedSubtractionGameKeepsDifferencesPositive()
@@ -471,7 +471,7 @@ Public Class MathTests
     End Sub
 
     ''' <summary>
-    ''' The Currency and Round checkboxes show no caption (slip S2).
+    ''' The Currency and Round checkboxes show no caption.
     ''' </summary>
     <Fact>
     Public Sub CheckboxesShowNoDistributionCaptions()
