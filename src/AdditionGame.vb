@@ -18,8 +18,8 @@ Public Class AdditionGame : Inherits Game
     <PropertyValidator(GetType(PropertyValidatorMinMax), 10, 100)> _
     Public Property NumberOfQuestions() As Integer = 50
 
-    Public Property [Addend1]() As New BasicAdditionAddend1
-    Public Property [Addend2]() As New BasicAdditionAddend2
+    Public Property Addend1() As New BasicAdditionAddend1
+    Public Property Addend2() As New BasicAdditionAddend2
     Public Property LimitSums() As New BasicAdditionLimitSums
 
 
@@ -70,7 +70,7 @@ Public Class AdditionGame : Inherits Game
                 dataItem.Active = True
             End If
 
-            dataItem.[Answer] = data.Groups(i).Solution.FormattedValue
+            dataItem.Answer = data.Groups(i).Solution.FormattedValue
             ' Numbers(0) is always addend 1 and Numbers(1) is addend 2, so a group of 3 and 5
             ' gives the clue "3 + 5 =".
             dataItem.Clue = data.Groups(i).Numbers(0).FormattedValue + " + " + data.Groups(i).Numbers(1).FormattedValue + " ="

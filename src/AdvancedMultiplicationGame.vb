@@ -297,7 +297,7 @@ Public Class MultiplicandProperties
 
     Private _rangeHigh As Long = 99
     Private _rangeLow As Long = 10
-    Private _distribution As DistributionEnumeration = DistributionEnumeration.[Normal]
+    Private _distribution As DistributionEnumeration = DistributionEnumeration.Normal
     ''' <summary>
     ''' Decimals is stored as a string. The Integer 0 converts to "0".
     ''' </summary>
@@ -451,7 +451,7 @@ Public Class MultiplierProperties
 
     Private _rangeHigh As Long = 99
     Private _rangeLow As Long = 10
-    Private _distribution As DistributionEnumeration = DistributionEnumeration.[Normal]
+    Private _distribution As DistributionEnumeration = DistributionEnumeration.Normal
     Private _decimals As String = 0
     Private _round As Boolean
 

@@ -18,8 +18,8 @@ Public Class DivisionGame : Inherits Game
     <PropertyValidator(GetType(PropertyValidatorMinMax), 10, 100)> _
     Public Property NumberOfQuestions() As Integer = 50
 
-    Public Property [Divisor]() As New BasicDivisionDivisor
-    Public Property [Quotient]() As New BasicDivisionQuotient
+    Public Property Divisor() As New BasicDivisionDivisor
+    Public Property Quotient() As New BasicDivisionQuotient
 
 
     Public Overrides Sub GetProperties(ByVal propGrid As PropertyGrid)

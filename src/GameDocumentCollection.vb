@@ -11,11 +11,11 @@ Public Class GameDocumentCollection
   ''' </summary>
   Public Overloads Sub Add(ByVal item As UGameDoc)
 
-    If (item Is Nothing) Then
+    If item Is Nothing Then
       Throw New ArgumentNullException("item")
     End If
     MyBase.Add(item)
-    item.Index = (MyBase.Count - 1)
+    item.Index = MyBase.Count - 1
   End Sub
 
   ''' <summary>
@@ -45,7 +45,7 @@ Public Class GameDocumentCollection
     If Not Me.disposedValue Then
       If disposing Then
         For Each game As UGameDoc In Me
-          If (Not (game) Is Nothing) Then
+          If game IsNot Nothing Then
             game.Dispose()
           End If
         Next
