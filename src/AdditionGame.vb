@@ -35,7 +35,7 @@ Public Class AdditionGame : Inherits Game
         categoryEnum.Property.Tag = Enumerations.PropertyTagEnumeration.Category
 
 
-        pe = propGrid.AppendProperty(categoryEnum, CByte(4), "Number of Items", Me, "NumberOfQuestions", "")
+        pe = propGrid.AppendProperty(categoryEnum, 4, "Number of Items", Me, "NumberOfQuestions", "")
         pe.Property.Feel = propGrid.GetRegisteredFeel("editupdown")
         pe.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         pe.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
@@ -300,7 +300,7 @@ Public Class AdditionGame : Inherits Game
         Dim addend2Number As Math.Number = numberGroup.Numbers(1)
 
         'Calculate Answer
-        numberGroup.Solution.DecimalValue = CDec(addend1Number.DecimalValue) + CDec(addend2Number.DecimalValue)
+        numberGroup.Solution.DecimalValue = addend1Number.DecimalValue + addend2Number.DecimalValue
         numberGroup.Solution.SetFormatting()
 
     End Sub

@@ -245,7 +245,7 @@ Public Class AdvancedMultiplicationGame
 
     Private Sub CalculateSolution(ByVal numberGroup As Math.NumberGroup)
         ' The product is taken in Decimal. Example: 1.5 × 2.25 gives exactly 3.375.
-        numberGroup.Solution.DecimalValue = CDec(numberGroup.Numbers(0).DecimalValue) * CDec(numberGroup.Numbers(1).DecimalValue)
+        numberGroup.Solution.DecimalValue = numberGroup.Numbers(0).DecimalValue * numberGroup.Numbers(1).DecimalValue
         numberGroup.Solution.Currency = Me.Currency
         ' The answer's decimal places come from the product itself, not from the operands. Padding
         ' is off, so no trailing zeros are added.

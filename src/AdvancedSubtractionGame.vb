@@ -132,7 +132,7 @@ Public Class AdvancedSubtractionGame
         catEnum.Property.Tag = PropertyTagEnumeration.Category
 
         'Number of questions.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Int32, PropertyDataTypeEnumeration), "Number of Items", Me, "NumberOfQuestions", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Int32, "Number of Items", Me, "NumberOfQuestions", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("editupdown")
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
         helpEnum.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
@@ -145,7 +145,7 @@ Public Class AdvancedSubtractionGame
         helpEnum.Property.Comment = "Determines whether questions are formatted as currency."
 
         'Decimals.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.EDecimalBox, PropertyDataTypeEnumeration), "Decimals", Me, "Decimals", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.EDecimalBox, "Decimals", Me, "Decimals", "")
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
         helpEnum.Property.Comment = "Sets the number of decimal places in each number."
         ' FormatNumbers forces two decimal places on every currency number, so a Decimals value
@@ -153,7 +153,7 @@ Public Class AdvancedSubtractionGame
         If Currency = True Then propGrid.EnableProperty(helpEnum, False) 'Disable decimal property if operating in currency mode.
 
         'Allow negative differences.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Boolean, PropertyDataTypeEnumeration), "Allow Negative Differences", Me, "AllowNegativeDifferences", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Boolean, "Allow Negative Differences", Me, "AllowNegativeDifferences", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
@@ -569,17 +569,17 @@ Public Class MinuendProperties
         Dim minAndMax As String = min & sep & (9999999999999999L).ToString("N0", System.Globalization.CultureInfo.CurrentCulture)
 
         'Range high.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Int64, PropertyDataTypeEnumeration), "Range High", Me, "RangeHigh", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Int64, "Range High", Me, "RangeHigh", "")
         helpEnum.Property.Comment = "Sets the high end of the value range. Valid values: " & minAndMax
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Range low.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Int64, PropertyDataTypeEnumeration), "Range Low", Me, "RangeLow", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Int64, "Range Low", Me, "RangeLow", "")
         helpEnum.Property.Comment = "Sets the low end of the value range. Valid values: " & minAndMax
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Distribution.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.EnumDistribution, PropertyDataTypeEnumeration), "Distribution", Me, "Distribution", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.EnumDistribution, "Distribution", Me, "Distribution", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyRadioButtonLook
         ' The row height is multiplied by the number of displayed values, so each radio button
@@ -589,7 +589,7 @@ Public Class MinuendProperties
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Round.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Boolean, PropertyDataTypeEnumeration), "Round", Me, "Round", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Boolean, "Round", Me, "Round", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
         helpEnum.Property.Comment = "Determines whether numbers are rounded down to highest value. Example: 289 becomes 200."
@@ -732,17 +732,17 @@ Public Class SubtrahendProperties
         Dim minAndMax As String = min & sep & (9999999999999999L).ToString("N0", System.Globalization.CultureInfo.CurrentCulture)
 
         'Range high.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Int64, PropertyDataTypeEnumeration), "Range High", Me, "RangeHigh", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Int64, "Range High", Me, "RangeHigh", "")
         helpEnum.Property.Comment = "Sets the high end of the value range. Valid values: " & minAndMax
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Range low.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Int64, PropertyDataTypeEnumeration), "Range Low", Me, "RangeLow", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Int64, "Range Low", Me, "RangeLow", "")
         helpEnum.Property.Comment = "Sets the low end of the value range. Valid values: " & minAndMax
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Distribution.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.EnumDistribution, PropertyDataTypeEnumeration), "Distribution", Me, "Distribution", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.EnumDistribution, "Distribution", Me, "Distribution", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyRadioButtonLook
         ' The row height is multiplied by the number of displayed values, so each radio button
@@ -752,7 +752,7 @@ Public Class SubtrahendProperties
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Round.
-        helpEnum = propGrid.AppendProperty(catEnum, CType(PropertyDataTypeEnumeration.Boolean, PropertyDataTypeEnumeration), "Round", Me, "Round", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyDataTypeEnumeration.Boolean, "Round", Me, "Round", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
         helpEnum.Property.Comment = "Determines whether numbers are rounded down to highest value. Example: 289 becomes 200."

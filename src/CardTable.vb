@@ -380,10 +380,10 @@ Public Class CardTable
 
             ' Position and size use card units minus the offsets, with no zoom factor. They cover
             ' the whole card, including the header.
-            myX = CInt(Me.Left) - leftOffset
-            myY = CInt(Me.Top) - topOffset
-            w = CInt(Me.Width)
-            h = CInt(Me.Height)
+            myX = Me.Left - leftOffset
+            myY = Me.Top - topOffset
+            w = Me.Width
+            h = Me.Height
 
             verticalRectangle = New Rectangle(myX, myY, w, h)
             myString = "SCHOOLHOUSE BINGO LIMITED"

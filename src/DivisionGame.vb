@@ -34,7 +34,7 @@ Public Class DivisionGame : Inherits Game
         categoryEnum.Property.Tag = Enumerations.PropertyTagEnumeration.Category
 
 
-        pe = propGrid.AppendProperty(categoryEnum, CByte(4), "Number of Items", Me, "NumberOfQuestions", "")
+        pe = propGrid.AppendProperty(categoryEnum, 4, "Number of Items", Me, "NumberOfQuestions", "")
         pe.Property.Feel = propGrid.GetRegisteredFeel("editupdown")
         pe.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         pe.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
@@ -231,7 +231,7 @@ Public Class DivisionGame : Inherits Game
         Dim dividend As Math.Number = numberGroup.Numbers(1)
 
         'Calculate Answer
-        If CDec(divisorNumber.DecimalValue) = 0 Then
+        If divisorNumber.DecimalValue = 0 Then
             numberGroup.Solution.DecimalValue = 0
         Else
             ' Integer division is exact here because the dividend was built as a multiple of
