@@ -112,13 +112,13 @@ Public Class AdvancedAdditionGame
     propEnum.Property.Tag = PropertyTagEnumeration.Generate
     propEnum.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
 
-    propEnum = propGrid.AppendProperty(rootEnum, 8, "Currency", Me, "Currency", "")
+    propEnum = propGrid.AppendProperty(rootEnum, PropertyIdEnumeration.Currency, "Currency", Me, "Currency", "")
     propEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
     propEnum.Property.Value.Look = New PropertyCheckboxLook
     propEnum.Property.Tag = PropertyTagEnumeration.Generate
     propEnum.Property.Comment = "Determines whether numbers are formatted as currency."
 
-    propEnum = propGrid.AppendProperty(rootEnum, 8001, "Decimals", Me, "Decimals", "")
+    propEnum = propGrid.AppendProperty(rootEnum, PropertyDataTypeEnumeration.EDecimalBox, "Decimals", Me, "Decimals", "")
     propEnum.Property.Tag = PropertyTagEnumeration.Generate
     propEnum.Property.Comment = "Sets the number of decimal places in each number."
 

@@ -91,7 +91,7 @@ Public Class AdvancedDivisionGame
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         prop.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
 
-        prop = propGrid.AppendProperty(root, 8, "Currency", Me, "Currency", "")
+        prop = propGrid.AppendProperty(root, Enumerations.PropertyIdEnumeration.Currency, "Currency", Me, "Currency", "")
         prop.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         prop.Property.Value.Look = New PropertyCheckboxLook()
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate

@@ -91,7 +91,7 @@ Public Class AdvancedMultiplicationGame
         propertyEnum.Property.Tag = PropertyTagEnumeration.Generate
         propertyEnum.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
         'Currency Property
-        propertyEnum = propGrid.AppendProperty(categoryEnum, 8, "Currency", Me, "Currency", "")
+        propertyEnum = propGrid.AppendProperty(categoryEnum, PropertyIdEnumeration.Currency, "Currency", Me, "Currency", "")
         propertyEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         propertyEnum.Property.Value.Look = New PropertyCheckboxLook()
         propertyEnum.Property.Tag = PropertyTagEnumeration.Generate
@@ -412,7 +412,7 @@ Public Class MultiplicandProperties
         propertyEnum.Property.Tag = PropertyTagEnumeration.Generate
 
         'Decimal Places
-        propertyEnum = propGrid.AppendProperty(subcategoryEnum, 8001, "Decimals", Me, "Decimals", "")
+        propertyEnum = propGrid.AppendProperty(subcategoryEnum, PropertyDataTypeEnumeration.EDecimalBox, "Decimals", Me, "Decimals", "")
         propertyEnum.Property.Tag = PropertyTagEnumeration.Generate
         propertyEnum.Property.Comment = "Sets the number of decimal places in each number."
         If isCurrency Then

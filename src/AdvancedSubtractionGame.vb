@@ -138,7 +138,7 @@ Public Class AdvancedSubtractionGame
         helpEnum.Property.Comment = "Sets the number of generated items for the data set. Range 10 to 100."
 
         'Currency.
-        helpEnum = propGrid.AppendProperty(catEnum, 8, "Currency", Me, "Currency", "")
+        helpEnum = propGrid.AppendProperty(catEnum, PropertyIdEnumeration.Currency, "Currency", Me, "Currency", "")
         helpEnum.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         helpEnum.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
         helpEnum.Property.Tag = PropertyTagEnumeration.Generate

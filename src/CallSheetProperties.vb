@@ -124,7 +124,7 @@ Public Class CallSheetProperties
         newRoot.Property.Tag = PropertyTagEnumeration.Category
 
         'callFont
-        newCategory = propGrid.AppendProperty(newRoot, 6, "Font", Me, "EditCallFont", "")
+        newCategory = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCallFont", "")
         newCategory.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
         ' The cell heights are measured with the font, so a new font lays the pages out again.
         newCategory.Property.Tag = PropertyTagEnumeration.Generate

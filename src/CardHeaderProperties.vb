@@ -146,7 +146,7 @@ Public Class CardHeaderProperties
             "Specifies how the bingo cards are numbered."
 
         'cardHeaderFont
-        newCategory = propGrid.AppendProperty(newRoot, 6, "Font", Me, "EditCardHeaderFont", "")
+        newCategory = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCardHeaderFont", "")
         newCategory.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
         newCategory.Property.Tag = PropertyTagEnumeration.Refresh
         newCategory.Property.Comment = "The font used to display the header text. " & _

@@ -822,7 +822,7 @@ Public Class CardSheetLayoutProperties
         propCategory.Property.Tag = _
             Enumerations.PropertyTagEnumeration.Category
         propItem = propGrid.AppendProperty(propCategory, _
-            5, _
+            Enumerations.PropertyIdEnumeration.CardSheets, _
             "Number of Card Sheets", Me, "CardSheets", "")
         propItem.Property.Feel = propGrid.GetRegisteredFeel("editupdown")
         propItem.Property.Tag = _
@@ -988,7 +988,7 @@ Public Class CardItemProperties
         propItem.Property.Comment = "Specifies the data " & _
         "element that appears on the bingo cards."
         propItem = propGrid.AppendProperty(propCategory, _
-        6, "Font", _
+        Enumerations.PropertyIdEnumeration.Font, "Font", _
         Me, "EditItemFont", "")
         propItem.Property.Feel = _
         propGrid.GetRegisteredFeel("editbutton")

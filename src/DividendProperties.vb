@@ -126,7 +126,7 @@ Public Class DividendProperties
         prop.Property.Comment = "Determines whether numbers have a normal or balanced distribution of values across the selected range."
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
 
-        prop = propGrid.AppendProperty(root, 8001, "Decimals", Me, "Decimals", "")
+        prop = propGrid.AppendProperty(root, Enumerations.PropertyDataTypeEnumeration.EDecimalBox, "Decimals", Me, "Decimals", "")
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         prop.Property.Comment = "Sets the number of decimal places in each number."
         If isCurrency = True Then

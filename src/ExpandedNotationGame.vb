@@ -134,7 +134,7 @@ Public Class ExpandedNotationGame
         propertyEnum.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
 
         'Decimal Places
-        propertyEnum = propGrid.AppendProperty(categoryEnum, 8001, "Decimals", Me, "DecimalPlaces", "")
+        propertyEnum = propGrid.AppendProperty(categoryEnum, Enumerations.PropertyDataTypeEnumeration.EDecimalBox, "Decimals", Me, "DecimalPlaces", "")
         propertyEnum.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         propertyEnum.Property.Comment = "Sets the number of decimal places."
     End Sub

@@ -110,8 +110,7 @@ Public Class UDataView
         Me.DataGridView1.DefaultCellStyle.Font = Me.DataGridView1.Font
 
         'Setup drop down menus for editing column
-        Dim comboColumn As DataGridViewComboBoxExColumn = DirectCast(DataGridView1.Columns(5), DataGridViewComboBoxExColumn)
-        comboColumn.Items.AddRange(GetComboItems)
+        Me.ColumnAssignedColumn.Items.AddRange(GetComboItems)
 
         'Add new row
         DataGridView1.Rows(0).Cells(0).Value = "1"
@@ -138,8 +137,7 @@ Public Class UDataView
         ' Mono does not carry the grid font over to the designer's cell style font.
         Me.DataGridView1.DefaultCellStyle.Font = Me.DataGridView1.Font
 
-        Dim comboColumn As DataGridViewComboBoxExColumn = DirectCast(DataGridView1.Columns(5), DataGridViewComboBoxExColumn)
-        comboColumn.Items.AddRange(GetComboItems)
+        Me.ColumnAssignedColumn.Items.AddRange(GetComboItems)
 
         AddGameGenerator(gameName, gameType, activeItems)
         CanPrintForLimited = GameGenerator.CanPrintForLimited
