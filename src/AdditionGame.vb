@@ -100,9 +100,9 @@ Public Class AdditionGame : Inherits Game
         Dim sumMaximum As Integer
         Dim sumMinimum As Integer
 
-        ' Create the duplicate count used to determine
-        ' whether all numbers are unique.
-        Dim duplicateCount As Integer
+        ' The number of groups already generated, which the duplicate check compares
+        ' against.
+        Dim generatedCount As Integer
         ' failure counts retries for the current item. failureCount counts items that used
         ' every retry and were kept as duplicates.
         Dim failure As Integer
@@ -230,7 +230,7 @@ Public Class AdditionGame : Inherits Game
                 End If
 
                 'Check for duplicates. If all numbers are duplicates, add to failure count.
-                If Not numberSet.CheckForDuplicates(duplicateCount, numberGroup) Then
+                If Not numberSet.CheckForDuplicates(generatedCount, numberGroup) Then
                     'Number is unique. Break duplicate loop.
                     Exit Do
                 Else
@@ -254,7 +254,7 @@ Public Class AdditionGame : Inherits Game
 
             ' Once a group is finished this counts it, so it always equals the number of items
             ' already generated before the next group's check.
-            duplicateCount = duplicateCount + 1
+            generatedCount = generatedCount + 1
         Next
 
 

@@ -370,18 +370,18 @@ Public Class AdvancedAdditionGame
     XmlUtilities.ReadProperties(iterator, Me, "AdvancedAdditionOptions")
 
     ' Get to the top level of the options to read the child objects.
-    Dim result1 As System.Xml.XPath.XPathNodeIterator = iterator.Current.SelectChildren("AdvancedAdditionOptions", "http://www.zallalor.com")
+    Dim optionsIterator As System.Xml.XPath.XPathNodeIterator = iterator.Current.SelectChildren("AdvancedAdditionOptions", "http://www.zallalor.com")
     ' Moves onto the first matching element before it is cloned.
-    result1.MoveNext()
+    optionsIterator.MoveNext()
 
     ' Create a clone of the iterator.
-    Dim result2 As System.Xml.XPath.XPathNodeIterator = result1.Clone
+    Dim optionsClone As System.Xml.XPath.XPathNodeIterator = optionsIterator.Clone
 
     ' Load the Addend 1 options.
-    Me.Addend1.ReadProperties(result2)
+    Me.Addend1.ReadProperties(optionsClone)
 
     ' Load the Addend 2 options.
-    Me.Addend2.ReadProperties(result2)
+    Me.Addend2.ReadProperties(optionsClone)
 
   End Sub
 

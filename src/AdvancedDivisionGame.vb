@@ -204,7 +204,7 @@ Public Class AdvancedDivisionGame
         For Each numberGroup In numberSet.Groups
             dividendNumber = numberGroup.Numbers(0)
             divisorNumber = numberGroup.Numbers(1)
-            Dim counter2 As Integer = 0
+            Dim retries As Integer = 0
             ' Redraws the whole pair until the duplicate check passes. After 1001 duplicate
             ' draws the loop stops, keeps the last pair and counts it in duplicationCounter.
             Do
@@ -225,12 +225,12 @@ Public Class AdvancedDivisionGame
                 If numberSet.CheckForDuplicates(counter, numberGroup) = False Then
                     Exit Do
                 Else
-                    If counter2 = 1000 Then
+                    If retries = 1000 Then
                         duplicationCounter += 1
                     End If
-                    counter2 += 1
+                    retries += 1
                 End If
-            Loop Until counter2 > 1000
+            Loop Until retries > 1000
 
             ' Formatting runs before the solution, so the quotient is taken from the operands
             ' after rounding and decimal places are applied.
@@ -316,9 +316,9 @@ Public Class AdvancedDivisionGame
 
         ' Selects the options element by the name and namespace that WriteProperties uses.
         ' Divisor and Dividend then both read from one clone of it.
-        Dim subIterator1 As XPathNodeIterator = iterator.Current.SelectChildren("AdvancedDivisionOptions", "http://www.zallalor.com")
-        subIterator1.MoveNext()
-        Dim subIterator As XPathNodeIterator = subIterator1.Clone()
+        Dim optionsIterator As XPathNodeIterator = iterator.Current.SelectChildren("AdvancedDivisionOptions", "http://www.zallalor.com")
+        optionsIterator.MoveNext()
+        Dim subIterator As XPathNodeIterator = optionsIterator.Clone()
 
         Divisor.ReadProperties(subIterator)
         Dividend.ReadProperties(subIterator)

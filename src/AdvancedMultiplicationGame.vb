@@ -118,9 +118,9 @@ Public Class AdvancedMultiplicationGame
         Dim numberSet As Math.NumberSet = Me.GenerateData(Me.NumberOfQuestions)
         Dim dataCollection As New GameDataCollection()
         Const SYMBOL = " "
-        Dim operand As String = SYMBOL & My.Resources.SymbolMultiplication & SYMBOL
+        Dim timesSign As String = SYMBOL & My.Resources.SymbolMultiplication & SYMBOL
 
-        Dim operator1 As String = " ="
+        Dim equalsSign As String = " ="
 
         For counter As Integer = 0 To numberSet.Groups.Count - 1
             Dim data As New GameDataItem()
@@ -132,7 +132,7 @@ Public Class AdvancedMultiplicationGame
             data.Answer = numberSet.Groups(counter).Solution.FormattedValue
             ' The clue is the multiplicand, the spaced multiplication symbol, the multiplier and "
             ' =". The answer is the formatted product.
-            data.Clue = numberSet.Groups(counter).Numbers(0).FormattedValue & operand & numberSet.Groups(counter).Numbers(1).FormattedValue & operator1
+            data.Clue = numberSet.Groups(counter).Numbers(0).FormattedValue & timesSign & numberSet.Groups(counter).Numbers(1).FormattedValue & equalsSign
             dataCollection.Add(data)
         Next
         Return dataCollection
@@ -183,7 +183,7 @@ Public Class AdvancedMultiplicationGame
             ' Up to 1001 draws per item. If every draw repeats an earlier item, the last draw is
             ' kept anyway and counted in duplicateCounter, so the set always has numberOfItems
             ' groups.
-            For loop1 As Integer = 0 To 1000
+            For attempt As Integer = 0 To 1000
                 number1.GeneratedValue = Math.Utilities.GetRandomLong(MultiplicandLow, MultiplicandHigh, MultiplicandDistributionType, multiplicandRanges)
                 number2.GeneratedValue = Math.Utilities.GetRandomLong(MultiplierLow, MultiplierHigh, MultiplierDistributionType, multiplierRanges)
 
@@ -203,7 +203,7 @@ Public Class AdvancedMultiplicationGame
                 ' Integer default of 0 and only goes up once a group is settled.
                 If Not numberSet.CheckForDuplicates(counter, currentGroup) Then
                     Exit For
-                ElseIf loop1 = 1000 Then
+                ElseIf attempt = 1000 Then
                     duplicateCounter += 1
                 End If
             Next

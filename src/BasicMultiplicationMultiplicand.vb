@@ -85,22 +85,22 @@ Public Class BasicMultiplicationMultiplicand
             Throw New ArgumentNullException("propGrid")
         End If
 
-        Dim addEnum As PropertyEnumerator = Nothing
+        Dim subcategoryEnum As PropertyEnumerator = Nothing
         Dim propEnum As PropertyEnumerator = Nothing
 
-        addEnum = propGrid.AppendSubCategory(categoryEnum, 1, subcategoryName)
+        subcategoryEnum = propGrid.AppendSubCategory(categoryEnum, 1, subcategoryName)
 
         Dim rangeString As String = 0.ToString("N0", System.Globalization.CultureInfo.CurrentCulture) & " to " & 999.ToString("N0", System.Globalization.CultureInfo.CurrentCulture)
 
-        propEnum = propGrid.AppendProperty(addEnum, 1, "Range High", Me, "RangeHigh", "")
+        propEnum = propGrid.AppendProperty(subcategoryEnum, 1, "Range High", Me, "RangeHigh", "")
         propEnum.Property.Comment = "Sets the high end of the value range. Valid values: " & rangeString
         propEnum.Property.Tag = PropertyTagEnumeration.Generate
 
-        propEnum = propGrid.AppendProperty(addEnum, 1, "Range Low", Me, "RangeLow", "")
+        propEnum = propGrid.AppendProperty(subcategoryEnum, 1, "Range Low", Me, "RangeLow", "")
         propEnum.Property.Comment = "Sets the low end of the value range. Valid values: " & rangeString
         propEnum.Property.Tag = PropertyTagEnumeration.Generate
 
-        propEnum = propGrid.AppendProperty(addEnum, 3, "Distribution", Me, "Distribution", "")
+        propEnum = propGrid.AppendProperty(subcategoryEnum, 3, "Distribution", Me, "Distribution", "")
         propEnum.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
         propEnum.Property.Value.Look = New PropertyRadioButtonLook
         ' Gives one row per displayed value, so both the Normal and Balanced radio buttons are

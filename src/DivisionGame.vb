@@ -98,7 +98,7 @@ Public Class DivisionGame : Inherits Game
 
         Dim quotientValue As Long
 
-        Dim duplicateCount As Integer
+        Dim generatedCount As Integer
         Dim failure As Integer
         Dim failureCount As Integer
 
@@ -167,7 +167,7 @@ Public Class DivisionGame : Inherits Game
                 dividend.GeneratedValue = divisorNumber.GeneratedValue * quotientValue
 
                 'Check for duplicates. If all numbers are duplicates, add to failure count.
-                If Not numberSet.CheckForDuplicates(duplicateCount, numberGroup) Then
+                If Not numberSet.CheckForDuplicates(generatedCount, numberGroup) Then
                     'Number is unique. Break duplicate loop.
                     Exit Do
                 Else
@@ -190,7 +190,7 @@ Public Class DivisionGame : Inherits Game
 
             ' Once a group is finished this counts it, so it always equals the number of items
             ' already generated before the next group's check.
-            duplicateCount = duplicateCount + 1
+            generatedCount = generatedCount + 1
         Next
 
         ' Recalculate Duplicates.

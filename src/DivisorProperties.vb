@@ -103,22 +103,22 @@ Public Class DivisorProperties
         If propGrid Is Nothing Then
             Throw New ArgumentNullException("propGrid")
         End If
-        Dim root As PropertyEnumerator = Nothing
+        Dim subcategoryEnum As PropertyEnumerator = Nothing
         Dim prop As PropertyEnumerator = Nothing
         Dim hoverMessage As String
 
-        root = propGrid.AppendSubCategory(categoryEnum, 1, subcategoryName)
+        subcategoryEnum = propGrid.AppendSubCategory(categoryEnum, 1, subcategoryName)
         hoverMessage = (-99999).ToString("N0", CultureInfo.CurrentCulture) & " to " & (99999).ToString("N0", CultureInfo.CurrentCulture)
 
-        prop = propGrid.AppendProperty(root, 1, "Range High", Me, "RangeHigh", "")
+        prop = propGrid.AppendProperty(subcategoryEnum, 1, "Range High", Me, "RangeHigh", "")
         prop.Property.Comment = "Sets the high end of the value range. Valid values: " & hoverMessage
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
 
-        prop = propGrid.AppendProperty(root, 1, "Range Low", Me, "RangeLow", "")
+        prop = propGrid.AppendProperty(subcategoryEnum, 1, "Range Low", Me, "RangeLow", "")
         prop.Property.Comment = "Sets the low end of the value range. Valid values: " & hoverMessage
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
 
-        prop = propGrid.AppendProperty(root, 3, "Distribution", Me, "Distribution", "")
+        prop = propGrid.AppendProperty(subcategoryEnum, 3, "Distribution", Me, "Distribution", "")
         prop.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
         prop.Property.Value.Look = New PropertyRadioButtonLook()
         ' Gives the radio list one row of height per displayed choice, which is two for Normal
@@ -127,11 +127,11 @@ Public Class DivisorProperties
         prop.Property.Comment = "Determines whether numbers have a normal or balanced distribution of values across the selected range."
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
 
-        prop = propGrid.AppendProperty(root, 1, "Decimals", Me, "Decimals", "")
+        prop = propGrid.AppendProperty(subcategoryEnum, 1, "Decimals", Me, "Decimals", "")
         prop.Property.Tag = Enumerations.PropertyTagEnumeration.Generate
         prop.Property.Comment = "Sets the number of decimal places in each number."
 
-        prop = propGrid.AppendProperty(root, 2, "Round", Me, "Round", "")
+        prop = propGrid.AppendProperty(subcategoryEnum, 2, "Round", Me, "Round", "")
         prop.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
         prop.Property.Value.Look = New PropertyCheckboxLook()
         prop.Property.Comment = "Determines whether numbers are rounded down to highest value. Example: 289 becomes 200."

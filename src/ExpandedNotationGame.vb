@@ -169,7 +169,7 @@ Public Class ExpandedNotationGame
     Private Function GenerateData(ByVal numberOfItems As Integer) As ExpandedNotationValueSetCollection
         Dim newDuplicate As Boolean   'This variable is the flag signifying a new duplicate item
         Dim listOfValues As New ExpandedNotationValueSetCollection()
-        Dim counter2, loopCounter As Integer
+        Dim counter2, duplicateCount As Integer
         Dim RangeLowTemp As Long = RangeLow
         Dim RangeHighTemp As Long = RangeHigh
         Dim decimalMultipliers As Decimal() = Math.Utilities.AcquireDecimalMultipliers(DecimalPlaces, 100)
@@ -231,7 +231,7 @@ Public Class ExpandedNotationGame
                     valueToAdd.Number = value
                     listOfValues.Add(valueToAdd)
                     ' This counts the accepted repeats that decide HasDuplicates.
-                    loopCounter += 1
+                    duplicateCount += 1
                 End If
 
                 'Increment the attempted collisions
@@ -247,7 +247,7 @@ Public Class ExpandedNotationGame
             x.CalculateSolution()
         Next
 
-        If loopCounter > 0 Then
+        If duplicateCount > 0 Then
             Me.HasDuplicates = True
         Else
             Me.HasDuplicates = False

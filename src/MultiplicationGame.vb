@@ -291,11 +291,11 @@ Public Class MultiplicationGame
 
         ' Factor settings are read from the MultiplicationOptions child in the same namespace
         ' that WriteProperties uses.
-        Dim i As XPathNodeIterator = iterator.Current.SelectChildren("MultiplicationOptions", "http://www.zallalor.com")
+        Dim optionsIterator As XPathNodeIterator = iterator.Current.SelectChildren("MultiplicationOptions", "http://www.zallalor.com")
 
-        i.MoveNext()
+        optionsIterator.MoveNext()
         ' The same clone serves both factor readers, which find their own elements by name.
-        Dim iterateClone As XPathNodeIterator = i.Clone
+        Dim iterateClone As XPathNodeIterator = optionsIterator.Clone
         Multiplicand.ReadProperties(iterateClone)
         Multiplier.ReadProperties(iterateClone)
 

@@ -490,7 +490,7 @@ Public Class QuickFactsValueSet : Implements ICloneable, IDisposable
     ''' with 4 and 5 gives "4 + 5 =" and "9".
     ''' </summary>
     Public Sub FormatQuestion()
-        Me.Question = FirstValue & " " & GetOperand() & " " & _
+        Me.Question = FirstValue & " " & GetOperatorSymbol() & " " & _
          SecondValue & " ="
         Me.Answer = Solution
     End Sub
@@ -498,7 +498,7 @@ Public Class QuickFactsValueSet : Implements ICloneable, IDisposable
     ''' The multiplication and division symbols come from resources. An unrecognised operation
     ''' yields an empty symbol.
     ''' </summary>
-    Private Function GetOperand() As String
+    Private Function GetOperatorSymbol() As String
         Select Case Me.Operation
             Case QuickFactsOperationEnumeration.Addition
                 Return "+"

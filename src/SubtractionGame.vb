@@ -174,20 +174,19 @@ Public Class SubtractionGame : Inherits Game
             number2 = numberGroup.Numbers(1)
             loopCount = 0
             Do
-                ' subtrahendHigh is passed as the lower bound and subtrahendLow as the upper
-                ' bound. When the subtrahend range reaches past the minuend, the upper bound
-                ' is cut to the minuend. For example, a minuend of 7 with a subtrahend range
+                ' When the subtrahend range reaches past the minuend, the upper bound is cut
+                ' to the minuend. For example, a minuend of 7 with a subtrahend range
                 ' of 1 to 9 caps the subtrahend at 7.
                 If Not Me.LimitDifferences.Limit Then
                     number1.GeneratedValue = Math.Utilities.GetRandomLong(rangeLow1, rangeHigh1, distribution1, rangeCol1)
                     If rangeHigh2 > number1.GeneratedValue Then
-                        subtrahendLow = CInt(number1.GeneratedValue)
-                        subtrahendHigh = NumberSet.CheckMinValue(rangeLow2, subtrahendLow)
+                        subtrahendHigh = CInt(number1.GeneratedValue)
+                        subtrahendLow = NumberSet.CheckMinValue(rangeLow2, subtrahendHigh)
                     Else
-                        subtrahendHigh = rangeLow2
-                        subtrahendLow = rangeHigh2
+                        subtrahendLow = rangeLow2
+                        subtrahendHigh = rangeHigh2
                     End If
-                    number2.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendHigh, subtrahendLow, distribution2, rangeCol2)
+                    number2.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendLow, subtrahendHigh, distribution2, rangeCol2)
                 Else
                     attemptCount = 0
                     Do
@@ -201,23 +200,23 @@ Public Class SubtractionGame : Inherits Game
                             counter += 1
                         Loop While counter <= 50
                         If rangeHigh2 > number1.GeneratedValue Then
-                            subtrahendLow = CInt(number1.GeneratedValue)
-                            subtrahendHigh = NumberSet.CheckMinValue(rangeLow2, subtrahendLow)
+                            subtrahendHigh = CInt(number1.GeneratedValue)
+                            subtrahendLow = NumberSet.CheckMinValue(rangeLow2, subtrahendHigh)
                         Else
                             ' Here the subtrahend's top is at or below the minuend. For
                             ' example, a minuend of 15 with range high 9 gives bounds of 6 to
                             ' 9; the low bound is kept within the subtrahend's range low and high.
-                            subtrahendHigh = NumberSet.CheckMinValue(System.Math.Max(number1.GeneratedValue - rangeHigh2, rangeLow2), rangeHigh2)
-                            subtrahendLow = rangeHigh2
+                            subtrahendLow = NumberSet.CheckMinValue(System.Math.Max(number1.GeneratedValue - rangeHigh2, rangeLow2), rangeHigh2)
+                            subtrahendHigh = rangeHigh2
                         End If
                         ' This narrows the bounds so the difference cannot exceed the maximum.
                         ' For example, a minuend of 15 with a maximum difference of 5 gives
                         ' bounds of 10 to 15.
-                        If (number1.GeneratedValue - subtrahendHigh) > limitedDifference Then
-                            subtrahendHigh = CInt(number1.GeneratedValue - limitedDifference)
-                            subtrahendLow = CInt(number1.GeneratedValue)
+                        If (number1.GeneratedValue - subtrahendLow) > limitedDifference Then
+                            subtrahendLow = CInt(number1.GeneratedValue - limitedDifference)
+                            subtrahendHigh = CInt(number1.GeneratedValue)
                         End If
-                        number2.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendHigh, subtrahendLow, distribution2, rangeCol2)
+                        number2.GeneratedValue = Math.Utilities.GetRandomLong(subtrahendLow, subtrahendHigh, distribution2, rangeCol2)
                         'CALCULATE DIFFERENCE
                         difference = number1.GeneratedValue - number2.GeneratedValue
                         ' A pair is accepted only when its difference falls within the minimum
@@ -302,9 +301,9 @@ Public Class SubtractionGame : Inherits Game
         XmlUtilities.ReadProperties(iterator, Me, "SubtractionOptions")
         ' The clone is taken after MoveNext, so the sub-objects read from the
         ' SubtractionOptions element, not the parent.
-        Dim multiSelect As XPathNodeIterator = iterator.Current.SelectChildren("SubtractionOptions", "http://www.bingo-options.example")
-        multiSelect.MoveNext()
-        Dim localIterator As XPathNodeIterator = multiSelect.Clone
+        Dim optionsIterator As XPathNodeIterator = iterator.Current.SelectChildren("SubtractionOptions", "http://www.bingo-options.example")
+        optionsIterator.MoveNext()
+        Dim localIterator As XPathNodeIterator = optionsIterator.Clone
         Me.Minuend.ReadProperties(localIterator)
         Me.Subtrahend.ReadProperties(localIterator)
         Me.LimitDifferences.ReadProperties(localIterator)
