@@ -12,9 +12,9 @@ Public Class CallPageCellCollection
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                Dim objObject As CallPageCell
-                For Each objObject In Me
-                    If objObject IsNot Nothing Then objObject.Dispose()
+                Dim objCell As CallPageCell
+                For Each objCell In Me
+                    If objCell IsNot Nothing Then objCell.Dispose()
                 Next
                 Me.Clear()
             End If

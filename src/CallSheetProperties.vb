@@ -119,28 +119,28 @@ Public Class CallSheetProperties
         End If
 
         Dim newRoot As PropertyEnumerator = Nothing
-        Dim newCategory As PropertyEnumerator = Nothing
+        Dim newProperty As PropertyEnumerator = Nothing
         newRoot = propGrid.AppendRootCategory(1, "Call Sheet")
         newRoot.Property.Tag = PropertyTagEnumeration.Category
 
         'callFont
-        newCategory = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCallFont", "")
-        newCategory.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
+        newProperty = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCallFont", "")
+        newProperty.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
         ' The cell heights are measured with the font, so a new font lays the pages out again.
-        newCategory.Property.Tag = PropertyTagEnumeration.Generate
-        newCategory.Property.Comment = "The font used to display the call sheet items. " & _
+        newProperty.Property.Tag = PropertyTagEnumeration.Generate
+        newProperty.Property.Comment = "The font used to display the call sheet items. " & _
             "Press the ellipsis button to display the font selection dialog. Maximum font size is 99 points."
 
         'foreColor
-        newCategory = propGrid.AppendProperty(newRoot, 1, "Text Color", Me, "ForeColor", "")
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = "Specifies the color used to display the call sheet items. " & _
+        newProperty = propGrid.AppendProperty(newRoot, 1, "Text Color", Me, "ForeColor", "")
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = "Specifies the color used to display the call sheet items. " & _
             "Press the ellipsis button to display the color selection dialog."
 
         'lineColor
-        newCategory = propGrid.AppendProperty(newRoot, 1, "Line Color", Me, "LineColor", "")
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = "Specifies the color of the lines around the call sheet items. " & _
+        newProperty = propGrid.AppendProperty(newRoot, 1, "Line Color", Me, "LineColor", "")
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = "Specifies the color of the lines around the call sheet items. " & _
             "Press the ellipsis button to display the color selection dialog."
     End Sub
 #End Region

@@ -115,47 +115,47 @@ Public Class CardHeaderProperties
 
         'cardHeader
         Dim newRoot As PropertyEnumerator = Nothing
-        Dim newCategory As PropertyEnumerator = Nothing
+        Dim newProperty As PropertyEnumerator = Nothing
         newRoot = propGrid.AppendRootCategory(1, "Card Header")
         newRoot.Property.Tag = PropertyTagEnumeration.Category
 
         'cardHeaderVisible
-        newCategory = propGrid.AppendProperty(newRoot, 2, "Visible", Me, "Visible", "")
-        newCategory.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
-        newCategory.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = _
+        newProperty = propGrid.AppendProperty(newRoot, 2, "Visible", Me, "Visible", "")
+        newProperty.Property.Feel = propGrid.GetRegisteredFeel("checkbox")
+        newProperty.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyCheckboxLook
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = _
             "Determines whether a header is displayed on each card."
 
         'cardHeaderText
-        newCategory = propGrid.AppendProperty(newRoot, 1, "Text", Me, "Text", "")
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = _
+        newProperty = propGrid.AppendProperty(newRoot, 1, "Text", Me, "Text", "")
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = _
             "Sets the text for the card header."
 
         'cardHeaderNumbering
-        newCategory = propGrid.AppendProperty(newRoot, 3, "Numbering", Me, "Numbering", "")
-        newCategory.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
-        newCategory.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyRadioButtonLook
+        newProperty = propGrid.AppendProperty(newRoot, 3, "Numbering", Me, "Numbering", "")
+        newProperty.Property.Feel = propGrid.GetRegisteredFeel("radiobutton")
+        newProperty.Property.Value.Look = New VisualHint.SmartPropertyGrid.PropertyRadioButtonLook
         ' The radio button row is as many lines tall as there are choices. The three Numbering
         ' values give a height multiplier of 3.
-        newCategory.Property.HeightMultiplier = newCategory.Property.Value.GetDisplayedValues.Length
+        newProperty.Property.HeightMultiplier = newProperty.Property.Value.GetDisplayedValues.Length
         ' Numbering is the only row here tagged Generate. The other rows are tagged Refresh.
-        newCategory.Property.Tag = PropertyTagEnumeration.Generate
-        newCategory.Property.Comment = _
+        newProperty.Property.Tag = PropertyTagEnumeration.Generate
+        newProperty.Property.Comment = _
             "Specifies how the bingo cards are numbered."
 
         'cardHeaderFont
-        newCategory = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCardHeaderFont", "")
-        newCategory.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = "The font used to display the header text. " & _
+        newProperty = propGrid.AppendProperty(newRoot, PropertyIdEnumeration.Font, "Font", Me, "EditCardHeaderFont", "")
+        newProperty.Property.Feel = propGrid.GetRegisteredFeel("editbutton")
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = "The font used to display the header text. " & _
             "Press the ellipsis button to display the font selection dialog. Maximum font size is 99 points."
 
         'cardHeaderColor
-        newCategory = propGrid.AppendProperty(newRoot, 1, "Color", Me, "HeaderColor", "")
-        newCategory.Property.Tag = PropertyTagEnumeration.Refresh
-        newCategory.Property.Comment = "Specifies the color used to display the header text. " & _
+        newProperty = propGrid.AppendProperty(newRoot, 1, "Color", Me, "HeaderColor", "")
+        newProperty.Property.Tag = PropertyTagEnumeration.Refresh
+        newProperty.Property.Comment = "Specifies the color used to display the header text. " & _
             "Press the ellipsis button to display the color selection dialog."
 
     End Sub

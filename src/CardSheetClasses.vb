@@ -119,9 +119,9 @@ Public Class CardPageCellCollection
         ' disposal.
         If Not Me.disposedValue Then
             If disposing Then
-                Dim objObject As CardPageCell
-                For Each objObject In Me
-                    If objObject IsNot Nothing Then objObject.Dispose()
+                Dim objCell As CardPageCell
+                For Each objCell In Me
+                    If objCell IsNot Nothing Then objCell.Dispose()
                 Next
                 Me.Clear()
             End If
@@ -232,9 +232,9 @@ Public Class PageColumnCollection
         ' disposal.
         If Not Me.disposedValue Then
             If disposing Then
-                Dim objObject As CardPageColumn
-                For Each objObject In Me
-                    If objObject IsNot Nothing Then objObject.Dispose()
+                Dim objColumn As CardPageColumn
+                For Each objColumn In Me
+                    If objColumn IsNot Nothing Then objColumn.Dispose()
                 Next
                 Me.Clear()
             End If

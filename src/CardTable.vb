@@ -368,7 +368,7 @@ Public Class CardTable
         Dim myY As Integer
         Dim h As Integer
         Dim w As Integer
-        Dim verticalRectangle As Rectangle
+        Dim bannerRectangle As Rectangle
 
         Try
             solidBrush = New SolidBrush(Color.LimeGreen)
@@ -385,9 +385,9 @@ Public Class CardTable
             w = Me.Width
             h = Me.Height
 
-            verticalRectangle = New Rectangle(myX, myY, w, h)
+            bannerRectangle = New Rectangle(myX, myY, w, h)
             myString = "SCHOOLHOUSE BINGO LIMITED"
-            graphics.DrawString(myString, myFont, solidBrush, verticalRectangle, myStringFormat)
+            graphics.DrawString(myString, myFont, solidBrush, bannerRectangle, myStringFormat)
         Finally
             ' The Finally block disposes the brush and font even when DrawString throws.
             If Not solidBrush Is Nothing Then

@@ -210,38 +210,37 @@ Public Class CardTableCell
     Public Sub AddPicture(ByVal picture As Image)
         ' Fits the picture inside Width - 8 by Height - 8, using the same 8-unit margin both ways.
         ' A 100 by 80 cell takes pictures up to 92 wide and 72 tall without scaling.
-        Dim vPadding As Integer
-        Dim h As Boolean
-        Dim hPadding As Integer
+        Dim padding As Integer
+        Dim resized As Boolean
 
         ' A Nothing picture leaves any existing Picture in place.
         If Not picture Is Nothing Then
 
             'if picture is too tall for our column, resize to height of column
-            vPadding = 8
-            If picture.Height > (Me.Height - vPadding) Then
-                Me.Picture = ImageUtilities.ScaleImageToHeight(picture, Me.Height - vPadding)
-                h = True
+            padding = 8
+            If picture.Height > (Me.Height - padding) Then
+                Me.Picture = ImageUtilities.ScaleImageToHeight(picture, Me.Height - padding)
+                resized = True
             End If
 
             'if resized to height, was image too wide for column? If yes, scale to width of column
-            If h = True Then
+            If resized = True Then
                 ' After a height fit the image can still be too wide, so it is scaled again to the
                 ' width.
-                If Me.Picture.Width > (Me.Width - vPadding) Then
+                If Me.Picture.Width > (Me.Width - padding) Then
                     Dim heightScaled As Image = Me.Picture
-                    Me.Picture = ImageUtilities.ScaleImageToWidth(heightScaled, Me.Width - vPadding)
+                    Me.Picture = ImageUtilities.ScaleImageToWidth(heightScaled, Me.Width - padding)
                     heightScaled.Dispose()
                 End If
             Else 'if not resized to height, was image too wide for column?  If yes, scale to width of column
-                If picture.Width > (Me.Width - vPadding) Then
-                    Me.Picture = ImageUtilities.ScaleImageToWidth(picture, Me.Width - vPadding)
-                    h = True
+                If picture.Width > (Me.Width - padding) Then
+                    Me.Picture = ImageUtilities.ScaleImageToWidth(picture, Me.Width - padding)
+                    resized = True
                 End If
             End If
 
             'if image does not have to be resized either by height or width, just copy into new image
-            If h = False Then
+            If resized = False Then
                 ' Even when unscaled, the stored image comes from CopyImage rather than being the
                 ' argument itself.
                 Me.Picture = ImageUtilities.CopyImage(picture)
@@ -444,15 +443,15 @@ Public Class CardTableCell
         End Try
 
         Dim sourceScaledRect As New RectangleF(0, 0, myWidth, myHeight)
-        Dim leftBl As Integer
-        Dim topBl As Integer
+        Dim leftEdge As Integer
+        Dim topEdge As Integer
 
         ' Centers the image at its own pixel size, treated as card units. A 60-wide image in a
         ' 100-wide cell at left 0 starts at 20.
-        leftBl = Me.Left + ((Me.Width - myWidth) \ 2)
-        topBl = Me.Top + ((Me.Height - myHeight) \ 2)
-        left = CInt((leftBl * zoom) - leftOffset)
-        top = CInt((topBl * zoom) - topOffset)
+        leftEdge = Me.Left + ((Me.Width - myWidth) \ 2)
+        topEdge = Me.Top + ((Me.Height - myHeight) \ 2)
+        left = CInt((leftEdge * zoom) - leftOffset)
+        top = CInt((topEdge * zoom) - topOffset)
         w = CInt(myWidth * zoom)
         h = CInt(myHeight * zoom)
 
@@ -521,27 +520,26 @@ Public Class CardTableCell
         Dim minuteHandLength As Double = 0.9
         Dim hourHandLength As Double = 0.7
 
-        Dim controlX1, controlY1, controlX2, controlY2 As Single
+        Dim faceLeft, faceTop, faceWidth, faceHeight As Single
 
         'the clock is a square that fits into the cell
-        Dim tempWidth As Single
+        Dim faceSide As Single
 
         ' The face is a square 10 units smaller than the cell's shorter side. A 120 by 80 cell
         ' gives 70.
         If Me.Width > Me.Height Then
-            tempWidth = Me.Height - 10
+            faceSide = Me.Height - 10
         Else
-            tempWidth = Me.Width - 10
+            faceSide = Me.Width - 10
         End If
 
         ' Centers the square, so in that cell it starts 25 units in from Left and 5 down from Top.
-        ' controlX2 and controlY2 hold the zoomed side length, not a far corner.
-        controlX1 = (Me.Left + (Me.Width - tempWidth) / 2) * zoom - leftOffset
-        controlY1 = (Me.Top + (Me.Height - tempWidth) / 2) * zoom - topOffset
-        controlX2 = tempWidth * zoom
-        controlY2 = tempWidth * zoom
+        faceLeft = (Me.Left + (Me.Width - faceSide) / 2) * zoom - leftOffset
+        faceTop = (Me.Top + (Me.Height - faceSide) / 2) * zoom - topOffset
+        faceWidth = faceSide * zoom
+        faceHeight = faceSide * zoom
 
-        myRectangle = New RectangleF(controlX1, controlY1, controlX2, controlY2)
+        myRectangle = New RectangleF(faceLeft, faceTop, faceWidth, faceHeight)
 
         ' A face that cannot be drawn is skipped, and the hands are still drawn.
         Try
@@ -565,13 +563,13 @@ Public Class CardTableCell
         Dim myRadius As Integer = 0 'Initialize a variable
 
         'Since the clock is a square but contains a circle
-        myRadius = CInt(controlX2) \ 2 'find the Radius of the circle
+        myRadius = CInt(faceWidth) \ 2 'find the Radius of the circle
 
         Dim x As Integer
         Dim y As Integer
         'make the center point of our clock, which will appear to be a circle
-        x = CInt(controlX1 + myRadius)
-        y = CInt(controlY1 + myRadius)
+        x = CInt(faceLeft + myRadius)
+        y = CInt(faceTop + myRadius)
         myCenter = New Point(x, y)
 
         'Set the color of the hand
@@ -602,7 +600,7 @@ Public Class CardTableCell
             Else
                 AmPm = "PM"
             End If
-            Me.DrawAmPM(myGraphics, zoom, leftOffset, topOffset, myStringFormat, AmPm, tempWidth)
+            Me.DrawAmPM(myGraphics, zoom, leftOffset, topOffset, myStringFormat, AmPm, faceSide)
         End If
 
         'Dispose of the clock hand pens
@@ -617,14 +615,14 @@ Public Class CardTableCell
     ''' Draws AM or PM when the clock is showing non-military time
     ''' </summary>
     Private Sub DrawAmPM(ByVal graphics As Graphics, ByVal zoom As Single, _
-            ByVal leftOffset As Integer, ByVal topOffset As Integer, ByVal myStringFormat As StringFormat, _
+            ByVal leftOffset As Integer, ByVal topOffset As Integer, ByVal stringFormat As StringFormat, _
             ByVal amPM As String, ByVal myDiameter As Single)
 
         ' Unlike Draw, this throws on missing arguments.
         If graphics Is Nothing Then
             Throw New ArgumentNullException("graphics")
         End If
-        If myStringFormat Is Nothing Then
+        If stringFormat Is Nothing Then
             Throw New ArgumentNullException("stringFormat")
         End If
 
@@ -642,7 +640,7 @@ Public Class CardTableCell
         Dim drawFont As Font
 
         drawFont = New Font(Me.MyFont.Name, Me.MyFont.Size * zoom, Me.MyFont.Style)
-        style = CType(myStringFormat.Clone, StringFormat)
+        style = CType(stringFormat.Clone, StringFormat)
         style.Alignment = StringAlignment.Center
         style.LineAlignment = StringAlignment.Center
 
