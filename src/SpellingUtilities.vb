@@ -101,16 +101,16 @@ Module SpellingUtilities
 
         Dim result As New SpellCheckResult
 
-        Dim s As FormSpellCheck = New FormSpellCheck(textToBeChecked)
+        Dim spellCheckForm As FormSpellCheck = New FormSpellCheck(textToBeChecked)
         Try
 
-            s.Spellchecker.LanguageParser = PreviewSpellChecker.LanguageParser
-            s.Spellchecker.DictFilePath = PreviewSpellChecker.DictFilePath
+            spellCheckForm.Spellchecker.LanguageParser = PreviewSpellChecker.LanguageParser
+            spellCheckForm.Spellchecker.DictFilePath = PreviewSpellChecker.DictFilePath
 
             ' A user dictionary that can't be accessed is skipped, and the check still runs with
             ' the main dictionary.
             Try
-                s.Spellchecker.SetUserDictionary(GetUserDictionaryFilePath)
+                spellCheckForm.Spellchecker.SetUserDictionary(GetUserDictionaryFilePath)
             Catch ex As UnauthorizedAccessException
                 ' Not a critical error. Just don't use the dictionary.
             End Try
@@ -121,21 +121,21 @@ Module SpellingUtilities
             ' example, workspace Left 100, Width 800 and dialog Width 400 give 100 + (800 - 400) \
             ' 2 = 300.
             If FormWorkspace.AppSettings.SpellCheckerLocation.Left = 0 Then
-                s.Left = FormWorkspace.Left + (FormWorkspace.Width - s.Width) \ 2
+                spellCheckForm.Left = FormWorkspace.Left + (FormWorkspace.Width - spellCheckForm.Width) \ 2
             Else
-                s.Left = FormWorkspace.AppSettings.SpellCheckerLocation.Left
-                s.Top = FormWorkspace.AppSettings.SpellCheckerLocation.Top
+                spellCheckForm.Left = FormWorkspace.AppSettings.SpellCheckerLocation.Left
+                spellCheckForm.Top = FormWorkspace.AppSettings.SpellCheckerLocation.Top
             End If
 
 
-            Dim d As DialogResult = s.ShowDialog()
+            Dim formResult As DialogResult = spellCheckForm.ShowDialog()
             ' Blank output leaves CheckedText at its default in the result.
-            If s.CheckedText.Trim <> String.Empty Then
-                result.CheckedText = s.CheckedText
+            If spellCheckForm.CheckedText.Trim <> String.Empty Then
+                result.CheckedText = spellCheckForm.CheckedText
             End If
             ' Only Cancel marks the result as canceled; any other dialog result counts as
             ' completed.
-            If d = DialogResult.Cancel Then
+            If formResult = DialogResult.Cancel Then
                 result.Canceled = True
             End If
             Return result
@@ -143,10 +143,10 @@ Module SpellingUtilities
         Finally
             ' This runs on every exit, including cancel and exceptions, so the next dialog opens
             ' where this one was left.
-            FormWorkspace.AppSettings.SpellCheckerLocation.Left = s.Left
-            FormWorkspace.AppSettings.SpellCheckerLocation.Top = s.Top
-            If Not s Is Nothing Then
-                s.Dispose()
+            FormWorkspace.AppSettings.SpellCheckerLocation.Left = spellCheckForm.Left
+            FormWorkspace.AppSettings.SpellCheckerLocation.Top = spellCheckForm.Top
+            If Not spellCheckForm Is Nothing Then
+                spellCheckForm.Dispose()
             End If
 
         End Try
@@ -223,11 +223,11 @@ Module SpellingUtilities
             Return False
         End If
 
-        Dim ar As ArrayList = GetAvailableSpellCheckDictionaries()
-        If ar.Count = 0 Then
+        Dim installedDictionaries As ArrayList = GetAvailableSpellCheckDictionaries()
+        If installedDictionaries.Count = 0 Then
             Utilities.ShowErrorMessage("A spelling dictionary file could not be located. Ensure at least one dictionary file is available in the dictionaries folder in the program folder.")
             Return False
-        ElseIf ar.IndexOf(dictionaryName) > -1 Then
+        ElseIf installedDictionaries.IndexOf(dictionaryName) > -1 Then
             Return True
         Else
             Return False
@@ -337,7 +337,7 @@ Module SpellingUtilities
         Dim Fixed_Path As String = Application.StartupPath & "\Dictionaries"
         Dim dir As New DirectoryInfo(Fixed_Path)
 
-        Dim AL As New ArrayList
+        Dim dictionaryNames As New ArrayList
         Dim fil As FileInfo
         Dim FileArray() As FileInfo = dir.GetFiles
 
@@ -348,32 +348,32 @@ Module SpellingUtilities
 
                 Select Case fil.Name
                     Case "us-english.dict"
-                        AL.Add("English (U.S.)")
+                        dictionaryNames.Add("English (U.S.)")
                     Case "uk-english.dict"
-                        AL.Add("English (U.K.)")
+                        dictionaryNames.Add("English (U.K.)")
                     Case "usuk-english.dict"
-                        AL.Add("English (U.S. + U.K.)")
+                        dictionaryNames.Add("English (U.S. + U.K.)")
                     Case "french.dict"
-                        AL.Add("French")
+                        dictionaryNames.Add("French")
                     Case "german.dict"
-                        AL.Add("German")
+                        dictionaryNames.Add("German")
                     Case "spanish.dict"
-                        AL.Add("Spanish")
+                        dictionaryNames.Add("Spanish")
                     Case "dutch.dict"
-                        AL.Add("Dutch")
+                        dictionaryNames.Add("Dutch")
                     Case "italian.dict"
-                        AL.Add("Italian")
+                        dictionaryNames.Add("Italian")
                     Case "portuguese.dict"
-                        AL.Add("Portuguese")
+                        dictionaryNames.Add("Portuguese")
                     Case "danish.dict"
-                        AL.Add("Danish")
+                        dictionaryNames.Add("Danish")
                 End Select
             End If
         Next fil
 
         ' Sorted so the names appear alphabetically whatever the file order on disk.
-        AL.Sort()
-        Return AL
+        dictionaryNames.Sort()
+        Return dictionaryNames
 
     End Function
 

@@ -197,7 +197,7 @@ Public Class UDataView
     ''' </summary>
     Private m_shownItems As Integer
 
-    Private Sub UDesignView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub UDataView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     'Saves bar size
@@ -523,19 +523,19 @@ Public Class UDataView
     End Sub
 
     Public Sub EditItemActivation()
-        Using ngp As New FormDataSelection
+        Using selectionForm As New FormDataSelection
 
             'Comes form altered value of data, which must be retrieved before generation
-            ngp.NumericUpDownSelect.Value = m_activeItemCount
+            selectionForm.NumericUpDownSelect.Value = m_activeItemCount
             'the maximum items on a card
-            ngp.NumericUpDownSelect.Maximum = DataItemCount()
+            selectionForm.NumericUpDownSelect.Maximum = DataItemCount()
 
-            Dim dialogResult As DialogResult = ngp.ShowDialog()
+            Dim dialogResult As DialogResult = selectionForm.ShowDialog()
             If dialogResult = Windows.Forms.DialogResult.OK Then
-                If ngp.RadioButtonRandom.Checked Then
-                    ItemActivationRandom(Convert.ToInt32(ngp.NumericUpDownSelect.Value))
+                If selectionForm.RadioButtonRandom.Checked Then
+                    ItemActivationRandom(Convert.ToInt32(selectionForm.NumericUpDownSelect.Value))
                 Else
-                    ItemActivationOrdered(Convert.ToInt32(ngp.NumericUpDownSelect.Value))
+                    ItemActivationOrdered(Convert.ToInt32(selectionForm.NumericUpDownSelect.Value))
                 End If
             End If
         End Using
@@ -1696,20 +1696,15 @@ Public Class UDataView
             Dim nodeIterator As XPathNodeIterator = currentNav.SelectChildren(XPathNodeType.Element)
 
             wordListCollection = New ArrayList
-            Dim currentName As String = String.Empty
             While nodeIterator.MoveNext
 
-                currentName = nodeIterator.Current.Name
-
-                'Get the name of the element
+                'Get the element
                 currentNav = nodeIterator.Current
-                currentName = currentNav.LocalName
                 'Create a WORD collection to store each individual word with its clue and images.
                 'Put that collection into the wordlist array to hold them all.
                 Dim elementIterator As XPathNodeIterator = currentNav.SelectChildren(XPathNodeType.Element)
                 Dim itemList As New ArrayList
                 While elementIterator.MoveNext
-                    currentName = elementIterator.Current.Name
                     ' WORD and CLUE values are stored in document order. Item 0 becomes the answer
                     ' and item 1 the clue only when WORD comes first.
                     Select Case elementIterator.Current.Name.ToUpper
@@ -1791,7 +1786,7 @@ Public Class UDataView
         m_blockControlEvents = True
         Try
             Dim stringRead As String = String.Empty
-            Dim responseCount As Integer
+            Dim lineCount As Integer
             Dim stringArray() As String = Nothing
             Do
                 Try
@@ -1800,9 +1795,9 @@ Public Class UDataView
                     ' ends the loop.
                     If stringRead <> String.Empty Then
                         ' The array grows by one element per non-empty line.
-                        ReDim Preserve stringArray(responseCount)
-                        stringArray(responseCount) = stringRead
-                        responseCount += 1
+                        ReDim Preserve stringArray(lineCount)
+                        stringArray(lineCount) = stringRead
+                        lineCount += 1
 
                     End If
                 Catch exception As IOException
@@ -1830,42 +1825,42 @@ Public Class UDataView
                 'Create a new row
                 Dim row As New DataGridViewRow
                 row.CreateCells(DataGridView1)
-                Dim splitStringHolder As Integer = itemList.Length
-                For Count As Integer = 0 To itemList.Length - 1
+                Dim fieldCount As Integer = itemList.Length
+                For fieldIndex As Integer = 0 To itemList.Length - 1
 
                     ' With two or more fields, the first is the answer. The clue comes from field
                     ' 1, 2 or 3 for pattern 0, 1 or 2. Example: "cat|feline|noun" split on "|"
                     ' gives answer "cat", with clue "feline" for pattern 0 or "noun" for pattern
                     ' 1. Pattern 2 on that line sets no clue.
-                    If splitStringHolder >= 2 Then
-                        If Count = 0 Then
+                    If fieldCount >= 2 Then
+                        If fieldIndex = 0 Then
                             'if the count of splitStrings count is >=2, the clue would be under the tab on one answer.
-                            row.Cells(2).Value = itemList(Count).Trim
+                            row.Cells(2).Value = itemList(fieldIndex).Trim
                         End If
 
-                        If Count = 1 AndAlso pattern = 0 Then
-                            row.Cells(4).Value = itemList(Count).Trim
+                        If fieldIndex = 1 AndAlso pattern = 0 Then
+                            row.Cells(4).Value = itemList(fieldIndex).Trim
                         End If
 
-                        If Count = 2 AndAlso pattern = 1 Then
-                            row.Cells(4).Value = itemList(Count).Trim
+                        If fieldIndex = 2 AndAlso pattern = 1 Then
+                            row.Cells(4).Value = itemList(fieldIndex).Trim
                         End If
 
-                        If Count = 3 AndAlso pattern = 2 Then
-                            row.Cells(4).Value = itemList(Count).Trim
+                        If fieldIndex = 3 AndAlso pattern = 2 Then
+                            row.Cells(4).Value = itemList(fieldIndex).Trim
                         End If
                     End If
 
                     ' A line without the delimiter becomes an answer with no clue.
-                    If splitStringHolder = 1 Then
-                        row.Cells(2).Value = itemList(Count).Trim
+                    If fieldCount = 1 Then
+                        row.Cells(2).Value = itemList(fieldIndex).Trim
                     End If
                     'Input text into the row's 2nd cell, answer
                     row.Cells(1).Value = CBool("True")
 
                     'in the 6th cell input any.
                     row.Cells(5).Value = "Any"
-                Next 'Count
+                Next 'fieldIndex
 
                 'Add new row
                 DataGridView1.Rows.Add(row)
