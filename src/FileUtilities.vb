@@ -393,21 +393,21 @@ Module FileUtilities
             While applicationInfoNodes.MoveNext()
                 ' Name is the qualified name, so a prefixed child does not match. If an element
                 ' repeats, the last one wins.
-                Dim nodeValue As String = applicationInfoNodes.Current.Name
+                Dim nodeName As String = applicationInfoNodes.Current.Name
 
                 ' assign the version information
-                If nodeValue = "Application" Then
+                If nodeName = "Application" Then
                     versionInfo.ApplicationName = applicationInfoNodes.Current.Value
-                ElseIf nodeValue = "VersionMajor" Then
+                ElseIf nodeName = "VersionMajor" Then
                     ' CInt throws on non-numeric text, and that is not caught here.
                     versionInfo.MajorVersion = CInt(applicationInfoNodes.Current.Value)
-                ElseIf nodeValue = "VersionMinor" Then
+                ElseIf nodeName = "VersionMinor" Then
                     versionInfo.MinorVersion = CInt(applicationInfoNodes.Current.Value)
-                ElseIf nodeValue = "VersionBuild" Then
+                ElseIf nodeName = "VersionBuild" Then
                     versionInfo.BuildVersion = CInt(applicationInfoNodes.Current.Value)
-                ElseIf nodeValue = "VersionRevision" Then
+                ElseIf nodeName = "VersionRevision" Then
                     versionInfo.RevisionVersion = CInt(applicationInfoNodes.Current.Value)
-                ElseIf nodeValue = "Version" Then
+                ElseIf nodeName = "Version" Then
                     versionInfo.Version = applicationInfoNodes.Current.Value
                 End If
             End While

@@ -1,5 +1,5 @@
 Public Class FormAbout
-    Private Sub FAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' These fonts replace the designer fonts at run time.
         LabelApplicationName.Font = FontUtilities.GetSafeFont("Segoe UI", 22, FontStyle.Regular)
         LabelVersion.Font = FontUtilities.GetSafeFont("Segoe UI", 12, FontStyle.Regular)

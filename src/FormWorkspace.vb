@@ -378,11 +378,11 @@ Public Class FormWorkspace
             If Not gameIterator.MoveNext() Then Return Nothing
             Dim infoIterator As XPathNodeIterator = gameIterator.Current.SelectChildren("Game", GameNamespace)
             If Not infoIterator.MoveNext() Then Return Nothing
-            Dim gameName As XPathNodeIterator = infoIterator.Current.SelectChildren("GameName", GameNamespace)
-            Dim gameType As XPathNodeIterator = infoIterator.Current.SelectChildren("GameType", GameNamespace)
-            If Not gameName.MoveNext() OrElse Not gameType.MoveNext() Then Return Nothing
+            Dim nameIterator As XPathNodeIterator = infoIterator.Current.SelectChildren("GameName", GameNamespace)
+            Dim typeIterator As XPathNodeIterator = infoIterator.Current.SelectChildren("GameType", GameNamespace)
+            If Not nameIterator.MoveNext() OrElse Not typeIterator.MoveNext() Then Return Nothing
 
-            Dim gameDoc As New UGameDoc(gameName.Current.Value, gameType.Current.Value, NewGameActiveItems)
+            Dim gameDoc As New UGameDoc(nameIterator.Current.Value, typeIterator.Current.Value, NewGameActiveItems)
             gameDoc.ReadProperties(gameIterator)
             gameDoc.FilePath = filePath
             Return gameDoc

@@ -26,8 +26,8 @@ Public Class UStartPage
 
     Private Sub MetroTileItemUpdate_Click(sender As Object, e As System.EventArgs) Handles MetroTileItemUpdate.Click
         ' A form shown with ShowDialog is not disposed on close, so Using releases it.
-        Using fu As New FormUpdate
-            fu.ShowDialog()
+        Using updateForm As New FormUpdate
+            updateForm.ShowDialog()
         End Using
     End Sub
 
@@ -92,11 +92,11 @@ Public Class UStartPage
     End Sub
 
     Private Sub OpenRecentDocument()
-        Dim recentDoc As ListViewItem
+        Dim recentItem As ListViewItem
 
         ' A click on empty space or on the header leaves nothing selected.
         If ListViewRecentDocs.SelectedItems.Count > 0 Then
-            recentDoc = ListViewRecentDocs.SelectedItems(0)
+            recentItem = ListViewRecentDocs.SelectedItems(0)
         Else
             ' nothing selected so just exit
             Exit Sub
@@ -104,12 +104,12 @@ Public Class UStartPage
 
         ' The full path was stored in the tooltip by ShowRecentDocuments, so it doubles as the key
         ' for opening or removing the entry.
-        If System.IO.File.Exists(recentDoc.ToolTipText) Then
-            FormWorkspace.OpenGame(recentDoc.ToolTipText)
+        If System.IO.File.Exists(recentItem.ToolTipText) Then
+            FormWorkspace.OpenGame(recentItem.ToolTipText)
         Else
             Utilities.ShowWarningMessage("File could not be found.")
 
-            RecentDocumentUtilities.RemoveFromRecentDocuments(recentDoc.ToolTipText)
+            RecentDocumentUtilities.RemoveFromRecentDocuments(recentItem.ToolTipText)
             FormWorkspace.RefreshStartPage()
         End If
     End Sub
