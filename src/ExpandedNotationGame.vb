@@ -179,7 +179,7 @@ Public Class ExpandedNotationGame
 
         Dim valueToAdd As ExpandedNotationValueSet
         'Determine the minimum value.
-        RangeLowTemp = Math.Utilities.CheckMinValue(RangeLowTemp, RangeHighTemp)
+        RangeLowTemp = Math.NumberSet.CheckMinValue(RangeLowTemp, RangeHighTemp)
 
         'Get range of possible digits available
         digitRanges = Math.Utilities.SetRanges(RangeLowTemp, RangeHighTemp)
@@ -197,7 +197,7 @@ Public Class ExpandedNotationGame
                 'Generate the number
                 value = CDec(Math.Utilities.GetRandomLong(RangeLowTemp, RangeHighTemp, Distribution, digitRanges))
                 'Set the number of decimal places
-                value *= decimalMultipliers(Math.Utilities.GetRandomCounter100)
+                value *= decimalMultipliers(Math.Utilities.GetDecimalCounter)
 
                 'Check for duplicated value. If so, set the flag and exit the loop
                 For counter2 = 0 To counter - 1

@@ -550,7 +550,7 @@ Public Class UDataView
         ItemActivation(False)
 
         ' The first numberOfItems entries of the shuffled list become the rows to activate.
-        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(DataItemCount())
+        Dim randomInts As TCollection(Of Integer) = Math.Utilities.GetScrambledIntegers(DataItemCount())
 
         'Activate the specified number of items
         For rowsGenerated As Integer = 0 To numberOfItems - 1

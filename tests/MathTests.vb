@@ -465,7 +465,7 @@ Public Class MathTests
         Dim values As Integer() = Math.Utilities.GetRandomIntegerArray("1|2|9", 100)
         Assert.Equal(100, values.Length)
         Assert.Equal(New Integer() {1, 2, 9}, values.Distinct().OrderBy(Function(v) v).ToArray())
-        Dim rows As TCollection(Of Integer) = Math.Utilities.GetRandomizedIntegers(30)
+        Dim rows As TCollection(Of Integer) = Math.Utilities.GetScrambledIntegers(30)
         Assert.Equal(Enumerable.Range(0, 30).ToArray(), rows.OrderBy(Function(v) v).ToArray())
         Assert.NotEqual(Enumerable.Range(0, 30).ToArray(), rows.ToArray())
     End Sub

@@ -13,13 +13,6 @@ Namespace Math
 #Region "Ranges and random values"
 
         ''' <summary>
-        ''' Returns a low bound no greater than high: low itself, or high when low is above it.
-        ''' </summary>
-        Public Function CheckMinValue(ByVal low As Long, ByVal high As Long) As Long
-            Return NumberSet.CheckMinValue(low, high)
-        End Function
-
-        ''' <summary>
         ''' Splits low to high into its digit-count bands: 5 to 1200 gives 5 to 9, 10 to 99,
         ''' 100 to 999 and 1000 to 1200; negative values are banded the same way by their digits,
         ''' so -50 to 5 gives -50 to -10, -9 to -1 and 0 to 5.
@@ -81,17 +74,11 @@ Namespace Math
         End Function
 
         ''' <summary>
-        ''' Returns a random index into the 100-entry tables of GetDecimalPlaces, 0 to 99. It is
-        ''' drawn anew on every call, so each number gets its own decimal places.
+        ''' Returns a random index into the 100-entry tables of GetDecimalPlaces and
+        ''' AcquireDecimalMultipliers, 0 to 99. It is drawn anew on every call, so each number gets
+        ''' its own decimal places.
         ''' </summary>
         Public Function GetDecimalCounter() As Integer
-            Return _random.Next(100)
-        End Function
-
-        ''' <summary>
-        ''' Returns a random index into the 100-entry table of AcquireDecimalMultipliers, 0 to 99.
-        ''' </summary>
-        Public Function GetRandomCounter100() As Integer
             Return _random.Next(100)
         End Function
 
@@ -135,13 +122,6 @@ Namespace Math
                 result.Add(value)
             Next
             Return result
-        End Function
-
-        ''' <summary>
-        ''' Returns the row indexes 0 to count - 1 in random order.
-        ''' </summary>
-        Public Function GetRandomizedIntegers(ByVal count As Integer) As TCollection(Of Integer)
-            Return GetScrambledIntegers(count)
         End Function
 
 #End Region
