@@ -41,10 +41,7 @@ Public Class FormPreferences
 
     Public Sub LoadDictionaries()
 
-        Dim dictionaries As ArrayList
-        dictionaries = SpellingUtilities.GetAvailableSpellCheckDictionaries
-
-        ComboBoxDictionaries.DataSource = dictionaries
+        ComboBoxDictionaries.DataSource = SpellingUtilities.GetAvailableSpellCheckDictionaries
 
         'set the combo box to the application preference
         If (SpellingUtilities.IsValidDictionary(FormWorkspace.AppSettings.SpellingDictionaryName)) Then

@@ -84,8 +84,7 @@ Public Class Game
   ' Data functions
   Public Overridable Function AcquireData(ByVal gameName As String, ByVal activeItems As Integer) As GameDataCollection
     ' Default return value for base class
-    Dim data As New GameDataCollection
-    Return data
+    Return New GameDataCollection
   End Function
 
   ''' <summary>
@@ -95,8 +94,7 @@ Public Class Game
   Public Overridable Function AcquireData(ByVal activeItems As Integer) As GameDataCollection
 
     ' Default return value for base class
-    Dim data As New GameDataCollection
-    Return data
+    Return New GameDataCollection
   End Function
 
   Public Overridable Sub GetProperties(ByVal propGrid As PropertyGrid)

@@ -168,8 +168,7 @@ Public Class QuickFactsGame : Inherits Game
         Dim randomIndex As Integer
         Dim operation As QuickFactsOperationEnumeration
         Dim intValue1, intValue2 As Integer
-        Dim operationArray As New ArrayList
-        operationArray = GetSelectedOperationArray()
+        Dim operationArray As ArrayList = GetSelectedOperationArray()
         If operationArray.Count = 0 Then Return Nothing
         ' Indexes are drawn below with random.Next(100), which gives 0 to 99. These arrays
         ' must therefore hold at least 100 entries.
@@ -353,14 +352,10 @@ Public Class QuickFactsGame : Inherits Game
 
         ' The scrambled integers are used as indexes into delimitedArray. They must be a
         ' rearrangement of 0 to intArrayLength - 1.
-        Dim tempCol As MyCollections.TCollection(Of Integer) = Math.Utilities.GetScrambledIntegers(intArrayLength)
-        Dim tempInteger As Integer
+        Dim scrambledIndexes As MyCollections.TCollection(Of Integer) = Math.Utilities.GetScrambledIntegers(intArrayLength)
 
-        Dim intValue As Integer
         For i As Integer = 0 To intArray.Length - 1
-            tempInteger = tempCol.Item(i)
-            intValue = delimitedArray(tempInteger)
-            intArray(i) = intValue
+            intArray(i) = delimitedArray(scrambledIndexes.Item(i))
         Next
 
         Return intArray
@@ -518,9 +513,7 @@ Public Class QuickFactsValueSet : Implements ICloneable, IDisposable
     ''' </summary>
     Public Function Clone() As System.Object Implements System.ICloneable.Clone
 
-        Dim qfValueSet As QuickFactsValueSet
-        qfValueSet = Me.MemberwiseClone
-        Return qfValueSet
+        Return Me.MemberwiseClone
     End Function
     Private disposedValue As Boolean = False        ' To detect redundant calls
 
